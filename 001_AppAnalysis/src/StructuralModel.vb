@@ -72,7 +72,7 @@ Public Class StructuralModel
                         ' A value that does not convert, or a repeated name, throws in this
                         ' conversion or Add and is ignored, so the first numeric definition of a
                         ' name wins.
-                        variables.Add(partition(1), CDbl(partition(2)))
+                        variables.Add("$" & partition(1), CDbl(partition(2)))
                     Catch ex As System.Exception
 
                     End Try
@@ -193,7 +193,7 @@ Public Class StructuralModel
                     End If
 
                     'Element
-                    If (partition(0) = "element") Then
+                    If (partition(0) = "element" Or partition(0) = "rotSpring2Dir") Then
                         ' The beam types and woodspr read two node ids and ShellMITC4 reads four.
                         ' Other element types are ignored, and a repeated element id throws.
                         If (partition(1) = "elasticBeamColumn") Then
@@ -397,7 +397,7 @@ Public Class StructuralModel
                     ElseIf entity = "accelerations" Then
                         result = result + "X;"
                     ElseIf entity = "eigenvectors" Then
-                        result = result + "X"
+                        result = result + "X;"
                     ElseIf entity = "reactions" Then
                         result = result + "PX;"
                     Else
@@ -409,7 +409,7 @@ Public Class StructuralModel
                     ElseIf entity = "accelerations" Then
                         result = result + "Y;"
                     ElseIf entity = "eigenvectors" Then
-                        result = result + "Y"
+                        result = result + "Y;"
                     ElseIf entity = "reactions" Then
                         result = result + "PY;"
                     Else
@@ -421,7 +421,7 @@ Public Class StructuralModel
                     ElseIf entity = "accelerations" Then
                         result = result + "Z;"
                     ElseIf entity = "eigenvectors" Then
-                        result = result + "Z"
+                        result = result + "Z;"
                     ElseIf entity = "reactions" Then
                         result = result + "PZ;"
                     Else
@@ -433,7 +433,7 @@ Public Class StructuralModel
                     ElseIf entity = "accelerations" Then
                         result = result + "RX;"
                     ElseIf entity = "eigenvectors" Then
-                        result = result + "RX"
+                        result = result + "RX;"
                     ElseIf entity = "reactions" Then
                         result = result + "MX;"
                     Else
@@ -445,7 +445,7 @@ Public Class StructuralModel
                     ElseIf entity = "accelerations" Then
                         result = result + "RY;"
                     ElseIf entity = "eigenvectors" Then
-                        result = result + "RY"
+                        result = result + "RY;"
                     ElseIf entity = "reactions" Then
                         result = result + "MY;"
                     Else
@@ -514,7 +514,7 @@ Public Class StructuralModel
             ElseIf entity = "accelerations" Then
                 result = result + "X;"
             ElseIf entity = "eigenvectors" Then
-                result = result + "X"
+                result = result + "X;"
             ElseIf entity = "reactions" Then
                 result = result + "PX;"
             Else
@@ -566,7 +566,7 @@ Public Class StructuralModel
                                 If rec.Name = "forces" Then
                                     labels = "PX;PY;PZ;MX;MY;MZ;"
                                 Else
-                                    labels = ";;;;;;;"
+                                    labels = ";;;;;;"
                                 End If
                                 separators = separators & separators
                                 labels = labels & labels
