@@ -196,8 +196,10 @@ Partial Public Class DeclarationForm
         Do While SR.Peek <> -1
             Dim arr() As String
             ' Fields map to columns by position, in the order the save handler writes them:
-            ' Unumber, Elset, Props, Svars, DOFseq, Note, IProps.
+            ' Unumber, Elset, Props, Svars, DOFseq, Note, IProps. The empty field after the last
+            ' ";" is dropped, so a row gets no more values than there are columns.
             arr = SR.ReadLine.ToString.Split(";".ToCharArray)
+            ReDim Preserve arr(dectab.ColumnCount - 1)
             dectab.Rows.Add(arr)
         Loop
         SR.Close()
