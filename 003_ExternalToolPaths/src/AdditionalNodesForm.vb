@@ -48,22 +48,22 @@ Public Class AdditionalNodesForm
                 ' Node number is offset × wall index + row × (n + 1) + column + 1, since each row
                 ' holds n + 1 nodes. Bottom is row 0, column shift: offset 1000, wall 2, n = 4,
                 ' shift 3 gives 2004.
-                nodnum = CInt(CInt(My.Forms.Form1Window.offsetv.Text) * pl + (n + 1) * 0 + nshift.Value + 1)
+                nodnum = CInt(CInt(My.Forms.Form1.offsetv.Text) * pl + (n + 1) * 0 + nshift.Value + 1)
                 ' Step along the side is l1 / n, so l1 = 2, n = 4, shift 3 gives coor1 + 1.5.
                 c1 = coor1 + (l1 / n) * nshift.Value
                 c2 = coor2
             ElseIf nside.Text = "top" Then
-                nodnum = CInt(CInt(My.Forms.Form1Window.offsetv.Text) * pl + (n + 1) * m + nshift.Value + 1)
+                nodnum = CInt(CInt(My.Forms.Form1.offsetv.Text) * pl + (n + 1) * m + nshift.Value + 1)
                 c1 = coor1 + (l1 / n) * nshift.Value
                 c2 = coor2 + l2
             ElseIf nside.Text = "left" Then
-                nodnum = CInt(CInt(My.Forms.Form1Window.offsetv.Text) * pl + (n + 1) * nshift.Value + 1)
+                nodnum = CInt(CInt(My.Forms.Form1.offsetv.Text) * pl + (n + 1) * nshift.Value + 1)
                 c1 = coor1
                 c2 = coor2 + (l2 / m) * nshift.Value
             ElseIf nside.Text = "right" Then
                 ' Right side is column n of row shift: offset 1000, wall 2, n = 4, shift 1 gives
                 ' 2000 + 5 + 4 + 1 = 2010.
-                nodnum = CInt(CInt(My.Forms.Form1Window.offsetv.Text) * pl + (n + 1) * nshift.Value + n + 1)
+                nodnum = CInt(CInt(My.Forms.Form1.offsetv.Text) * pl + (n + 1) * nshift.Value + n + 1)
                 c1 = coor1 + l1
                 c2 = coor2 + (l2 / m) * nshift.Value
             End If
@@ -99,7 +99,7 @@ Public Class AdditionalNodesForm
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddCopyButton.Click
         ' Drops the offset × index base and adds index × 10 instead: 2004 with offset 1000 and
         ' wall 2 becomes 4 + 20 = 24.
-        nodes.Rows.Add(CInt(nod.Num) - CInt(My.Forms.Form1Window.offsetv.Text) * MeshState.Wall.Index + MeshState.Wall.Index * 10, nod.X, nod.Y, nod.Z)
+        nodes.Rows.Add(CInt(nod.Num) - CInt(My.Forms.Form1.offsetv.Text) * MeshState.Wall.Index + MeshState.Wall.Index * 10, nod.X, nod.Y, nod.Z)
     End Sub
     Private Sub ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If nodes.Rows.Count > 0 Then

@@ -1,0 +1,174 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class Form1Tests
+    Implements IDisposable
+
+    Private ReadOnly main As Form1
+
+    Public Sub New()
+        MeshState.Nodes.Clear()
+        MeshState.Wall = New MeshState.WallRecord()
+        main = Forms.Form1
+        main.Show()
+    End Sub
+
+    ' Types three walls with their origin at (1, 2, 3) and four by two divisions of 0.5; the
+    ' first becomes the selected wall.
+    Private Sub AddWalls()
+        main.walls.Rows.Add("XZ", "1", "2", "3", "2", "1", "4", "2")
+        main.walls.Rows.Add("YZ", "1", "2", "3", "2", "1", "4", "2")
+        main.walls.Rows.Add("XY", "1", "2", "3", "2", "1", "4", "1")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            form.Close()
+        Next
+    End Sub
+
+    ' The program's default form instances, as the dialogs reach them.
+    Private Shared ReadOnly Property Forms As Global.ExternalToolPaths.My.MyProject.MyForms
+        Get
+            Return Global.ExternalToolPaths.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Shared Function Rows(table As DataTable) As String()
+        Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(";", r.ItemArray)).ToArray()
+    End Function
+
+    Private Sub SelectWall(k As Integer)
+        main.walls.CurrentCell = main.walls.Rows(k - 1).Cells(0)
+    End Sub
+
+    ' Springs on nodes of wall 1 (1001 to 1015), wall 2 (2001 to 2015), an additional node and
+    ' nodes that are not in the mesh, then the check.
+    Private Sub CheckSprings()
+        AddWalls()
+        Dim extra As New MeshState.NodeRecord
+        extra.Num = "24"
+        MeshState.Nodes.Add(extra)
+        main.t.Rows.Add("0", "scr\a", "bottom", "1001", "1002", "1")
+        main.t.Rows.Add("0", "hd\a", "bottom", "1002", "1001", "1")
+        main.t.Rows.Add("1", "scr\b", "top", "1001", "9999", "1")
+        main.t.Rows.Add("2", "scr\b", "top", "24", "2015", "2")
+        main.t.Rows.Add("3", "x", "left", "2016", "9999", "2")
+        main.t.Rows.Add("0", "scr\a", "bottom", "1002", "1001", "1")
+        main.F()
+    End Sub
+
+    <Fact>
+    Public Sub TheMainWindowPicksAWallAndOpensTheDialogs()
+        AddWalls()
+        SelectWall(2)
+        Assert.Equal({"2", "YZ", "1", "3", "1", "4", "2"}, {CStr(MeshState.Wall.Index), MeshState.Wall.Plane, CStr(MeshState.Wall.X), CStr(MeshState.Wall.Z), CStr(MeshState.Wall.Length2), CStr(MeshState.Wall.Divisions1), CStr(MeshState.Wall.Divisions2)})
+
+        main.decButton.PerformClick()
+        main.nodesButton.PerformClick()
+        main.checkButton.PerformClick()
+
+        Assert.Equal({"Form1", "DeclarationForm", "AdditionalNodesForm"}, Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name))
+    End Sub
+
+    <Fact>
+    Public Sub CheckFindsMissingNodesDuplicatesAndTypesOfAnotherGroup()
+        CheckSprings()
+
+        Assert.Equal({"0;hd\a;bottom;1002;1001;1;duplWarn",
+                      "1;scr\b;top;1001;9999;1;Not found",
+                      "3;x;left;2016;9999;2;Not found",
+                      "0;scr\a;bottom;1002;1001;1;duplWarn",
+                      "Not found;;;ND;9999;;",
+                      "Not found;;;ND;2016;;"}, Rows(main.u))
+        Assert.Equal({1}, main.ak)
+        Assert.Equal("scr", main.aj("b"))
+        Assert.True(Forms.DuplicatesForm.Visible)
+        Assert.True(Forms.SpringErrorsForm.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub MeshErrorsCountAndDeleteNotFoundSpringsThenCheckAgain()
+        CheckSprings()
+        Dim errors As DuplicatesForm = Forms.DuplicatesForm
+        Assert.Equal({"4", "2"}, {errors.numspr.Text, errors.nodenotf.Text})
+
+        errors.Button2.PerformClick()
+
+        Assert.True(errors.IsDisposed)
+        Assert.Equal(4, main.t.Rows.Count)
+        Assert.Equal({"2", "0"}, {Forms.DuplicatesForm.numspr.Text, Forms.DuplicatesForm.nodenotf.Text})
+    End Sub
+
+    <Fact>
+    Public Sub MeshErrorsDeleteDuplicatesOnlyWhenTheUserSaysYes()
+        CheckSprings()
+
+        Answer("No")
+        Forms.DuplicatesForm.Button3.PerformClick()
+        Assert.Equal(6, main.t.Rows.Count)
+
+        Answer("Yes")
+        Forms.DuplicatesForm.Button3.PerformClick()
+        Assert.Equal({"0;scr\a;bottom;1001;1002;1", "1;scr\b;top;1001;9999;1", "2;scr\b;top;24;2015;2", "3;x;left;2016;9999;2"}, Rows(main.t))
+        Assert.DoesNotContain("duplWarn", String.Join(" ", Rows(main.u)))
+    End Sub
+
+    <Fact>
+    Public Sub SpringErrorsCorrectTheSelectedTypeToItsGroup()
+        CheckSprings()
+        Dim errors As SpringErrorsForm = Forms.SpringErrorsForm
+        errors.errt.Rows(0).Selected = True
+
+        errors.Button1.PerformClick()
+
+        Assert.Equal("scr\a", main.t.Rows(1)("Type"))
+        Assert.Equal("scr\a", errors.errt.Rows(0).Cells("Type").Value)
+    End Sub
+
+    <Fact>
+    Public Sub SearchFindsTheNodeOnEachSideAndMapsEachPlane()
+        Dim nodes As AdditionalNodesForm = Forms.AdditionalNodesForm
+        nodes.Show()
+        Dim found As New List(Of String)
+        Dim search = Sub(wall As Integer, side As String, shift As Integer)
+                         If wall > 0 Then SelectWall(wall)
+                         nodes.nside.SelectedItem = side
+                         nodes.nshift.Value = shift
+                         nodes.Button3.PerformClick()
+                         found.Add(nodes.coord.Text)
+                     End Sub
+
+        search(0, "bottom", 0)
+        AddWalls()
+        search(1, "bottom", 3)
+        search(1, "top", 3)
+        search(1, "left", 1)
+        search(1, "right", 1)
+        search(2, "bottom", 2)
+        search(3, "bottom", 2)
+
+        Assert.Equal({"Select a wall in the Spring tab", "1004_2.5_2_3", "1014_2.5_2_4", "1006_1_2_3.5", "1010_3_2_3.5", "2003_1_3_3", "3003_2_2_3"}, found)
+    End Sub
+
+    <Fact>
+    Public Sub AdditionalNodesAreCopiedDeletedHighlightedAndKept()
+        AddWalls()
+        Dim nodes As AdditionalNodesForm = Forms.AdditionalNodesForm
+        nodes.Show()
+        nodes.nshift.Value = 3
+        nodes.Button3.PerformClick()
+        nodes.AddCopyButton.PerformClick()
+        nodes.AddCopyButton.PerformClick()
+        nodes.Button2.PerformClick()
+        Assert.Equal({Drawing.Color.Empty, Drawing.Color.LightGray, Drawing.Color.LightGray}, nodes.nodes.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.DefaultCellStyle.BackColor))
+
+        nodes.nodes.ClearSelection()
+        nodes.nodes.Rows(2).Selected = True
+        nodes.Button4.PerformClick()
+        nodes.Button1.PerformClick()
+
+        Assert.Equal({"node,nset=base", "14 2.5 2 3"}, MeshState.Nodes.Select(Function(n) If(IsNumeric(n.Num), n.Num & " " & n.X & " " & n.Y & " " & n.Z, n.Num)))
+        Forms.AdditionalNodesForm.Show()
+        Assert.Equal(2, Forms.AdditionalNodesForm.nodes.Rows.Count)
+    End Sub
+End Class
