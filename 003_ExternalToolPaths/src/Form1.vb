@@ -57,6 +57,8 @@ Public Class Form1
     End Sub
 
     Private Sub checkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkButton.Click
+        'commit the spring still being typed in the springs grid's new row to t
+        Me.BindingContext(t).EndCurrentEdit()
         F()
     End Sub
 

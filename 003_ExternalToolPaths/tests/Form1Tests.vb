@@ -86,6 +86,27 @@ Public Class Form1Tests
         Assert.True(Forms.SpringErrorsForm.Visible)
     End Sub
 
+    ' The springs grid keeps a row being typed pending in the form's binding until the user moves
+    ' to another row; Check takes it, and Delete not found then removes it.
+    <Fact>
+    Public Sub CheckTakesTheSpringStillBeingTyped()
+        AddWalls()
+        Dim cm As CurrencyManager = CType(main.BindingContext(main.t), CurrencyManager)
+        'entering the new row, the grid adds a pending row to t's binding
+        main.springs.CurrentCell = main.springs.Rows(main.springs.NewRowIndex).Cells(1)
+        Dim typed As DataRowView = CType(cm.Current, DataRowView)
+        Dim cells() As String = {"0", "grpA\scr1", "bottom", "1001", "9999", "1"}
+        For c As Integer = 0 To cells.Length - 1
+            typed(c) = cells(c)
+        Next
+
+        main.checkButton.PerformClick()
+        Assert.Contains("0;grpA\scr1;bottom;1001;9999;1;Not found", Rows(main.u))
+
+        Forms.DuplicatesForm.Button2.PerformClick()
+        Assert.Equal(0, main.t.Rows.Count)
+    End Sub
+
     <Fact>
     Public Sub MeshErrorsCountAndDeleteNotFoundSpringsThenCheckAgain()
         CheckSprings()
