@@ -90,11 +90,11 @@ Public Class StructuralModel
             If partition.Length > 0 Then
                 For k = 0 To partition.Length() - 1
                     If variables.ContainsKey(partition(k)) Then
-                        ' Substitution is a plain substring replacement over the whole line, so
-                        ' the name is replaced wherever it occurs, including inside longer tokens.
+                        ' Only whole tokens are replaced, so a name inside a longer token stays.
                         ' The value is formatted with the current culture, the same culture the
                         ' later Double.Parse calls use.
-                        cleaned(j) = cleaned(j).Replace(partition(k), CStr(variables(partition(k))))
+                        partition(k) = CStr(variables(partition(k)))
+                        cleaned(j) = String.Join(" ", partition)
                     End If
                 Next
 
@@ -305,7 +305,7 @@ Public Class StructuralModel
                             'get node
                             For k = 0 To partition.Length - 1
                                 If partition(k).ToLower = "-node" Then
-                                    For m = 1 To k - marker - 1
+                                    For m = 1 To marker - k - 1
                                         tmpRec.Timestamps.Add(partition(k + m))
                                     Next
                                 ElseIf partition(k).ToLower = "-time" Then
@@ -357,7 +357,8 @@ Public Class StructuralModel
                                 If partition(k).ToLower = "-time" Then
                                     tmpRec.IsEnabled = True
                                 ElseIf partition(k).ToLower = "-ele" Then
-                                    For m = 1 To k - marker - 1
+                                    ' The ids run up to the response word, the last token.
+                                    For m = 1 To partition.Length - k - 2
                                         tmpRec.Timestamps.Add(partition(k + m))
                                     Next
                                 End If
@@ -631,223 +632,225 @@ Public Class StructuralModel
         ' file.
         If Settings.DofCount = 6 Then
             ' ".msh" is appended to fileName, and an existing file of that name is overwritten.
-            Dim writer As New IO.StreamWriter(fileName & ".msh")
+            Using writer As New IO.StreamWriter(fileName & ".msh")
 
-            'saveTotal as string
-            Dim header As String
-            'saves a line as string for usage
-            Dim line As String
+                'saveTotal as string
+                Dim header As String
+                'saves a line as string for usage
+                Dim line As String
 
-            'intro
-            header = "$MeshFormat" + vbNewLine _
-                + "2.2 0 8" + vbNewLine _
-                + "$EndMeshFormat"
-            ' MSH 2.2 header: version 2.2, file type 0 (ASCII), data size 8 (bytes per double).
-            writer.WriteLine(header)
+                'intro
+                header = "$MeshFormat" + vbNewLine _
+                    + "2.2 0 8" + vbNewLine _
+                    + "$EndMeshFormat"
+                ' MSH 2.2 header: version 2.2, file type 0 (ASCII), data size 8 (bytes per double).
+                writer.WriteLine(header)
 
-            'nodes
-            writer.WriteLine("$Nodes")
-            writer.WriteLine(Nodes.Count)
+                'nodes
+                writer.WriteLine("$Nodes")
+                writer.WriteLine(Nodes.Count)
 
-            For Each nodeId As Integer In Nodes.Keys
-                ' Inside this block DofCount is always 6, so every node is written with X, Y and
-                ' Z.
-                If Settings.DofCount = 6 Then
-                    writer.WriteLine(String.Format("{0} {1:F} {2:F} {3:F}", nodeId, Nodes(nodeId).X, Nodes(nodeId).Y, Nodes(nodeId).Z))
-                ElseIf Settings.DofCount = 3 Then
-                    writer.WriteLine(String.Format("{0} {1:F} {2:F}", nodeId, Nodes(nodeId).X, Nodes(nodeId).Y))
-                Else
-                    writer.WriteLine(String.Format("{0} {1:F}", nodeId, Nodes(nodeId).X))
-                End If
-            Next
-            writer.WriteLine("$EndNodes")
-            writer.WriteLine("$Elements")
-            writer.WriteLine(Elements.Count)
+                For Each nodeId As Integer In Nodes.Keys
+                    ' Inside this block DofCount is always 6, so every node is written with X, Y and
+                    ' Z.
+                    If Settings.DofCount = 6 Then
+                        writer.WriteLine(String.Format("{0} {1:F} {2:F} {3:F}", nodeId, Nodes(nodeId).X, Nodes(nodeId).Y, Nodes(nodeId).Z))
+                    ElseIf Settings.DofCount = 3 Then
+                        writer.WriteLine(String.Format("{0} {1:F} {2:F}", nodeId, Nodes(nodeId).X, Nodes(nodeId).Y))
+                    Else
+                        writer.WriteLine(String.Format("{0} {1:F}", nodeId, Nodes(nodeId).X))
+                    End If
+                Next
+                writer.WriteLine("$EndNodes")
+                writer.WriteLine("$Elements")
+                writer.WriteLine(Elements.Count)
 
-            For Each elemId As Integer In Elements.Keys
-                If Elements(elemId).ElementType = "elasticBeamColumn" Then
-                    ' Each element line holds the id, the element type, the tag count, two tags,
-                    ' then the node ids. Type 1 is a two-node line; type 3 below is a four-node
-                    ' quadrangle.
-                    writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
-                ElseIf Elements(elemId).ElementType = "elasticTimoshenkoBeam" Then
-                    writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
-                ElseIf Elements(elemId).ElementType = "forceBeamColumn" Then
-                    writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
-                ElseIf Elements(elemId).ElementType = "dispBeamColumn" Then
-                    writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
-                ElseIf Elements(elemId).ElementType = "rotSpring2Dir" Or Elements(elemId).ElementType = "woodspr" Then
-                    writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
-                ElseIf Elements(elemId).ElementType = "ShellMITC4" Then
-                    writer.WriteLine(String.Format("{0} 3 2 0 1 {1:D} {2:D} {3:D} {4:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1), Elements(elemId).NodeIds(2), Elements(elemId).NodeIds(3)))
-                End If
-            Next
-            writer.WriteLine("$EndElements")
+                For Each elemId As Integer In Elements.Keys
+                    If Elements(elemId).ElementType = "elasticBeamColumn" Then
+                        ' Each element line holds the id, the element type, the tag count, two tags,
+                        ' then the node ids. Type 1 is a two-node line; type 3 below is a four-node
+                        ' quadrangle.
+                        writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
+                    ElseIf Elements(elemId).ElementType = "elasticTimoshenkoBeam" Then
+                        writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
+                    ElseIf Elements(elemId).ElementType = "forceBeamColumn" Then
+                        writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
+                    ElseIf Elements(elemId).ElementType = "dispBeamColumn" Then
+                        writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
+                    ElseIf Elements(elemId).ElementType = "rotSpring2Dir" Or Elements(elemId).ElementType = "woodspr" Then
+                        writer.WriteLine(String.Format("{0} 1 2 0 1 {1:D} {2:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1)))
+                    ElseIf Elements(elemId).ElementType = "ShellMITC4" Then
+                        writer.WriteLine(String.Format("{0} 3 2 0 1 {1:D} {2:D} {3:D} {4:D}", elemId, Elements(elemId).NodeIds(0), Elements(elemId).NodeIds(1), Elements(elemId).NodeIds(2), Elements(elemId).NodeIds(3)))
+                    End If
+                Next
+                writer.WriteLine("$EndElements")
 
-            Dim c1, c2, c3, idx, tm As Long
-
-
-            For Each rec As Connection In Recorders.Values
-                ' List.Find returns the matching value itself, or 0 when that dof is absent, so
-                ' c1, c2 and c3 are 1, 2 and 3 when present and also serve as column offsets.
-                c1 = (rec.Marks.Find(Function(value As Integer) value = 1))
-                c2 = (rec.Marks.Find(Function(value As Integer) value = 2))
-                c3 = (rec.Marks.Find(Function(value As Integer) value = 3))
-                tm = rec.Marks.Count
-                ' Vector data needs dofs 1, 2 and 3; a recorder without all three is reported on
-                ' the console and gets no data blocks.
-                If c1 > 0 And c2 > 0 And c3 > 0 Then
-                    For i As Integer = 0 To rec.Tags.Count - 1
-                        line = rec.Tags.Item(i)
-
-                        idx = 0
-
-                        Dim partition() As String = line.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+                Dim c1, c2, c3, idx, tm As Long
 
 
-                        ' One data block is written per output line, that is, per recorded step.
-                        writer.WriteLine("$NodeData")
-                        If rec.Name <> "eigenvectors" Then
-                            writer.WriteLine(1 & vbCrLf & """" & rec.Host & rec.Name & """")
-                        Else
-                            writer.WriteLine(1 & vbCrLf & """" & rec.Host & rec.Name & "Mode : " & rec.Total & """")
-                        End If
+                For Each rec As Connection In Recorders.Values
+                    ' List.Find returns the matching value itself, or 0 when that dof is absent, so
+                    ' c1, c2 and c3 are 1, 2 and 3 when present and also serve as column offsets.
+                    c1 = (rec.Marks.Find(Function(value As Integer) value = 1))
+                    c2 = (rec.Marks.Find(Function(value As Integer) value = 2))
+                    c3 = (rec.Marks.Find(Function(value As Integer) value = 3))
+                    tm = rec.Marks.Count
+                    ' Vector data needs dofs 1, 2 and 3; a recorder without all three is reported on
+                    ' the console and gets no data blocks.
+                    If c1 > 0 And c2 > 0 And c3 > 0 Then
+                        For i As Integer = 0 To rec.Tags.Count - 1
+                            line = rec.Tags.Item(i)
 
-                        ' One real tag: the time value from the first column of this output line.
-                        writer.WriteLine(1 & vbCrLf & partition(0))
+                            idx = 0
 
-                        ' Only ids in the range that exist as nodes are counted, and the output
-                        ' columns are taken to hold exactly those nodes in ascending id order.
-                        For ti As Integer = rec.Offset To rec.Length
-                            If Nodes.ContainsKey(ti) Then idx += 1
-                        Next
+                            Dim partition() As String = line.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
 
-                        ' Integer tags: the step index, three components per entry, and the number
-                        ' of node entries that follow.
-                        writer.WriteLine(3 & vbCrLf & i & vbCrLf & 3 & vbCrLf & idx)
 
-                        idx = 0
-                        For ti As Integer = rec.Offset To rec.Length
-                            If Nodes.ContainsKey(ti) Then
-                                ' Column 0 of each output line is the time, followed by tm values
-                                ' per node in Marks order, so dof d of the idx-th node sits at
-                                ' column idx * tm + d. With tm = 6, the second node's X, Y and Z
-                                ' are columns 7, 8 and 9. This holds only while Marks begins 1, 2,
-                                ' 3.
-                                writer.WriteLine(ti & " " _
-                                            & partition(idx * tm + c1) & " " _
-                                            & partition(idx * tm + c2) & " " _
-                                            & partition(idx * tm + c3))
-                                idx += 1
+                            ' One data block is written per output line, that is, per recorded step.
+                            writer.WriteLine("$NodeData")
+                            If rec.Name <> "eigenvectors" Then
+                                writer.WriteLine(1 & vbCrLf & """" & rec.Host & rec.Name & """")
+                            Else
+                                writer.WriteLine(1 & vbCrLf & """" & rec.Host & rec.Name & "Mode : " & rec.Total & """")
                             End If
-                        Next
 
-                        writer.WriteLine("$EndNodeData")
-                    Next
-                Else
-                    Console.WriteLine("Necessary dofs not found in " & rec.Path)
-                End If
-            Next
+                            ' One real tag: the time value from the first column of this output line.
+                            writer.WriteLine(1 & vbCrLf & partition(0))
 
-            'check if there is an additional data file
-            If elementType Is Nothing Then
+                            ' Only ids in the range that exist as nodes are counted, and the output
+                            ' columns are taken to hold exactly those nodes in ascending id order.
+                            For ti As Integer = rec.Offset To rec.Length
+                                If Nodes.ContainsKey(ti) Then idx += 1
+                            Next
 
-                Do
-                    Console.WriteLine("Load additional info? y/n")
-                    line = Console.ReadLine()
-                Loop Until line = "n" Or line = "y" Or line = "N" Or line = "Y"
-                If line = "y" Or line = "Y" Then
-                    'try to read it
-                    Console.Write("input file name: ")
-                    line = Console.ReadLine
-                    If File.Exists(line) Then
-                        Dim extraLines As List(Of String) = New List(Of String)
+                            ' Integer tags: the step index, three components per entry, and the number
+                            ' of node entries that follow.
+                            writer.WriteLine(3 & vbCrLf & i & vbCrLf & 3 & vbCrLf & idx)
 
-                        Dim sr As New System.IO.StreamReader(line)
-                        ' test that there is a line to read
-                        If sr.Peek <> -1 Then
-                            Dim headerLine As String = sr.ReadLine
-                            Dim dataLine As String
-                            Do While sr.Peek <> -1
-                                extraLines.Add(sr.ReadLine())
-                            Loop
-                            sr.Close()
-
-                            'for each line check which node or element
-                            Dim ids() As String = headerLine.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-                            Dim id As Integer
-                            For row = 0 To extraLines.Count - 1
-                                ' The extra file's first line is "node" or another word, followed
-                                ' by ids. Each later line starts with a time value and then holds
-                                ' one value per id.
-                                If ids(0) = "node" Then
-                                    writer.WriteLine("$NodeData")
-                                Else
-                                    writer.WriteLine("$ElementData")
-                                End If
-                                dataLine = extraLines(row)
-                                Dim values() As String = dataLine.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-                                writer.WriteLine(1 & vbCrLf & """Additional Info""")
-                                writer.WriteLine(1 & vbCrLf & values(0))
-                                If ids(0) = "node" Then
-                                    writer.WriteLine(3 & vbCrLf & row & vbCrLf & 1 & vbCrLf & 2 * (ids.Length - 1))
-                                Else
-                                    writer.WriteLine(3 & vbCrLf & row & vbCrLf & 1 & vbCrLf & (ids.Length - 1))
-                                End If
-                                For col = 1 To ids.Length - 1
-                                    ' Ids are looked up as elements even under a "node" header.
-                                    ' Each value is then written to both end nodes of that
-                                    ' element, which is why 2 * (ids.Length - 1) entries are
-                                    ' declared. Ids that are not in Elements are skipped.
-                                    id = ids(col)
-                                    If Elements.ContainsKey(id) Then
-                                        If ids(0) = "node" Then
-                                            writer.WriteLine(Elements(id).NodeIds(0) & " " & values(col))
-                                            writer.WriteLine(Elements(id).NodeIds(1) & " " & values(col))
-                                        Else
-                                            writer.WriteLine(id & " " & values(col))
-                                        End If
-
-                                    End If
-                                Next
-                                If ids(0) = "node" Then
-                                    writer.WriteLine("$EndNodeData")
-                                Else
-                                    writer.WriteLine("$EndElementData")
+                            idx = 0
+                            For ti As Integer = rec.Offset To rec.Length
+                                If Nodes.ContainsKey(ti) Then
+                                    ' Column 0 of each output line is the time, followed by tm values
+                                    ' per node in Marks order, so dof d of the idx-th node sits at
+                                    ' column idx * tm + d. With tm = 6, the second node's X, Y and Z
+                                    ' are columns 7, 8 and 9. This holds only while Marks begins 1, 2,
+                                    ' 3.
+                                    writer.WriteLine(ti & " " _
+                                                & partition(idx * tm + c1) & " " _
+                                                & partition(idx * tm + c2) & " " _
+                                                & partition(idx * tm + c3))
+                                    idx += 1
                                 End If
                             Next
 
-                        Else
-                            Console.WriteLine("Error reading the file. Empty file maybe?")
-                        End If
-
+                            writer.WriteLine("$EndNodeData")
+                        Next
                     Else
-                        Console.WriteLine("file does not exists.")
-                    End If
-                End If
-            Else
-                writer.WriteLine("$NodeData")
-                writer.WriteLine(1 & vbCrLf & """Additional Info""")
-                writer.WriteLine(1 & vbCrLf & "0")
-                Dim count As Integer = 0
-                For Each elem As Element In Elements.Values
-                    If elem.ElementType = elementType Then count += 1
-                Next
-                ' Every element of the given type marks its first node with 1 and its second with
-                ' 2. A node shared by several such elements is written once per element.
-                writer.WriteLine(3 & vbCrLf & "0" & vbCrLf & 1 & vbCrLf & 2 * count)
-                For Each elem As Element In Elements.Values
-                    If elem.ElementType = elementType Then
-                        writer.WriteLine(elem.NodeIds(0) & " " & 1)
-                        writer.WriteLine(elem.NodeIds(1) & " " & 2)
+                        Console.WriteLine("Necessary dofs not found in " & rec.Path)
                     End If
                 Next
-                writer.WriteLine("$EndNodeData")
-            End If
 
-            Console.WriteLine("Done.")
-            'clean up
-            writer.Close()
+                'check if there is an additional data file
+                If elementType Is Nothing Then
+
+                    Do
+                        Console.WriteLine("Load additional info? y/n")
+                        line = Console.ReadLine()
+                    Loop Until line = "n" Or line = "y" Or line = "N" Or line = "Y"
+                    If line = "y" Or line = "Y" Then
+                        'try to read it
+                        Console.Write("input file name: ")
+                        line = Console.ReadLine
+                        If File.Exists(line) Then
+                            Dim extraLines As List(Of String) = New List(Of String)
+
+                            Dim sr As New System.IO.StreamReader(line)
+                            ' test that there is a line to read
+                            If sr.Peek <> -1 Then
+                                Dim headerLine As String = sr.ReadLine
+                                Dim dataLine As String
+                                Do While sr.Peek <> -1
+                                    extraLines.Add(sr.ReadLine())
+                                Loop
+                                sr.Close()
+
+                                'for each line check which node or element
+                                Dim ids() As String = headerLine.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+                                Dim id As Integer
+                                Dim known As Integer = ids.Skip(1).Count(Function(value As String) Elements.ContainsKey(CInt(value)))
+                                For row = 0 To extraLines.Count - 1
+                                    ' The extra file's first line is "node" or another word, followed
+                                    ' by ids. Each later line starts with a time value and then holds
+                                    ' one value per id.
+                                    If ids(0) = "node" Then
+                                        writer.WriteLine("$NodeData")
+                                    Else
+                                        writer.WriteLine("$ElementData")
+                                    End If
+                                    dataLine = extraLines(row)
+                                    Dim values() As String = dataLine.Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+                                    writer.WriteLine(1 & vbCrLf & """Additional Info""")
+                                    writer.WriteLine(1 & vbCrLf & values(0))
+                                    If ids(0) = "node" Then
+                                        writer.WriteLine(3 & vbCrLf & row & vbCrLf & 1 & vbCrLf & 2 * known)
+                                    Else
+                                        writer.WriteLine(3 & vbCrLf & row & vbCrLf & 1 & vbCrLf & known)
+                                    End If
+                                    For col = 1 To ids.Length - 1
+                                        ' Ids are looked up as elements even under a "node" header.
+                                        ' Each value is then written to both end nodes of that
+                                        ' element, which is why 2 * known entries are declared. Ids
+                                        ' that are not in Elements are skipped and not counted.
+                                        id = ids(col)
+                                        If Elements.ContainsKey(id) Then
+                                            If ids(0) = "node" Then
+                                                writer.WriteLine(Elements(id).NodeIds(0) & " " & values(col))
+                                                writer.WriteLine(Elements(id).NodeIds(1) & " " & values(col))
+                                            Else
+                                                writer.WriteLine(id & " " & values(col))
+                                            End If
+
+                                        End If
+                                    Next
+                                    If ids(0) = "node" Then
+                                        writer.WriteLine("$EndNodeData")
+                                    Else
+                                        writer.WriteLine("$EndElementData")
+                                    End If
+                                Next
+
+                            Else
+                                sr.Close()
+                                Console.WriteLine("Error reading the file. Empty file maybe?")
+                            End If
+
+                        Else
+                            Console.WriteLine("file does not exists.")
+                        End If
+                    End If
+                Else
+                    writer.WriteLine("$NodeData")
+                    writer.WriteLine(1 & vbCrLf & """Additional Info""")
+                    writer.WriteLine(1 & vbCrLf & "0")
+                    Dim count As Integer = 0
+                    For Each elem As Element In Elements.Values
+                        If elem.ElementType = elementType Then count += 1
+                    Next
+                    ' Every element of the given type marks its first node with 1 and its second with
+                    ' 2. A node shared by several such elements is written once per element.
+                    writer.WriteLine(3 & vbCrLf & "0" & vbCrLf & 1 & vbCrLf & 2 * count)
+                    For Each elem As Element In Elements.Values
+                        If elem.ElementType = elementType Then
+                            writer.WriteLine(elem.NodeIds(0) & " " & 1)
+                            writer.WriteLine(elem.NodeIds(1) & " " & 2)
+                        End If
+                    Next
+                    writer.WriteLine("$EndNodeData")
+                End If
+
+                Console.WriteLine("Done.")
+                'clean up
+            End Using
         Else
             Console.WriteLine("dof number not supported")
         End If

@@ -120,6 +120,18 @@ recorder Element -file def.out -eleRange 6 6 deformation"
     End Sub
 
     <Fact>
+    Public Sub ParseReplacesWholeVariablesAndReadsAnExplicitElementList()
+        Dim model As StructuralModel = Parsed("model basic -ndm 3 -ndf 6
+set L 3.0
+set Lw 5.0
+node 1 $L $Lw 0.0
+recorder Element -file f.out -time -ele 6 7 force")
+
+        Assert.Equal({3.0, 5.0}, {model.Nodes(1).X, model.Nodes(1).Y})
+        Assert.Equal({"6", "7"}, model.Recorders("f.out").Timestamps)
+    End Sub
+
+    <Fact>
     Public Sub RecordersAddedAtThePromptsSkipAnInvalidType()
         Dim model As New StructuralModel()
         Dim answers As String = Join({"1", "1", "1", "4", "y", "1", "9", "y", "1", "4", "2", "1", "2", "Y", "2", "1", "3", "n"}, vbLf)
