@@ -5,16 +5,16 @@ Partial Public Class DeclarationForm
 
     Enum SpringKind
         SingleScrew
+        ReservedSlot1
         SingleHoldDown
         SingleAngleBracket
         CompositeScrew
         CompositeHoldDown
         CompositeAngleBracket
+        ReservedSlot7
         DiagonalLightFrame
         LumpedContact
         LinearSpring
-        ReservedSlot9
-        ReservedSlot10
         ReservedSlot11
     End Enum
 
@@ -222,23 +222,24 @@ Partial Public Class DeclarationForm
     End Sub
 
     Private Sub writebutt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles writebutt.Click
+        writedec.FileName = ""
         writedec.ShowDialog()
         If writedec.FileName = "" Then Exit Sub
-        Dim ggg As New IO.StreamWriter(writedec.FileName, False)
-        For abc As Integer = 0 To dectab.Rows.Count - 1
-            Dim cba As String = "3"
-            ' Worked numbers: "5" and "1,3" have three characters or fewer, so the second test
-            ' sets 2. "3,2,1" has five characters and keeps 3.
-            If dectab.Rows(abc).Cells("DOFseq").Value.ToString.Length <= 1 Then cba = "1"
-            If dectab.Rows(abc).Cells("DOFseq").Value.ToString.Length <= 3 Then cba = "2"
-            ggg.WriteLine("** " & dectab.Rows(abc).Cells("Note").Value)
-            ' With the index-0 defaults and direction "X" this gives: *USER
-            ' ELEMENT,TYPE=U100,NODES=2,COORDINATES=2,PROPERTIES=12,IPROPERTIES=1,VARIABLES=12
-            ggg.WriteLine("*USER ELEMENT,TYPE=U" & dectab.Rows(abc).Cells("Unumber").Value & ",NODES=2,COORDINATES=" & cba & ",PROPERTIES=" & dectab.Rows(abc).Cells("Props").Value & ",IPROPERTIES=" & dectab.Rows(abc).Cells("IProps").Value & ",VARIABLES=" & dectab.Rows(abc).Cells("Svars").Value)
-            ggg.WriteLine(dectab.Rows(abc).Cells("DOFseq").Value)
-            ggg.WriteLine("**")
-        Next
-        ggg.Close()
+        Using ggg As New IO.StreamWriter(writedec.FileName, False)
+            For abc As Integer = 0 To dectab.Rows.Count - 1
+                Dim cba As String = "3"
+                ' Worked numbers: "5" has one character and sets 1, "1,3" has three and sets 2.
+                ' "3,2,1" has five characters and keeps 3.
+                If dectab.Rows(abc).Cells("DOFseq").Value.ToString.Length <= 3 Then cba = "2"
+                If dectab.Rows(abc).Cells("DOFseq").Value.ToString.Length <= 1 Then cba = "1"
+                ggg.WriteLine("** " & dectab.Rows(abc).Cells("Note").Value)
+                ' With the index-0 defaults and direction "X" this gives: *USER
+                ' ELEMENT,TYPE=U100,NODES=2,COORDINATES=1,PROPERTIES=12,IPROPERTIES=1,VARIABLES=12
+                ggg.WriteLine("*USER ELEMENT,TYPE=U" & dectab.Rows(abc).Cells("Unumber").Value & ",NODES=2,COORDINATES=" & cba & ",PROPERTIES=" & dectab.Rows(abc).Cells("Props").Value & ",IPROPERTIES=" & dectab.Rows(abc).Cells("IProps").Value & ",VARIABLES=" & dectab.Rows(abc).Cells("Svars").Value)
+                ggg.WriteLine(dectab.Rows(abc).Cells("DOFseq").Value)
+                ggg.WriteLine("**")
+            Next
+        End Using
 
     End Sub
 

@@ -38,10 +38,13 @@ Public Class DeclarationFormTests
 
         form.planesel.SelectedItem = "XZ"
         form.sprtype.SelectedIndex = DeclarationForm.SpringKind.CompositeHoldDown
-        Assert.Equal({"1000", "scr", "37", "0", "53", "3,2,1", "CompositeHoldDown"}, Defaults())
+        Assert.Equal({"2000", "gap", "44", "0", "52", "3,2,1", "CompositeHoldDown"}, Defaults())
 
         form.sprtype.SelectedIndex = DeclarationForm.SpringKind.LinearSpring
-        Assert.Equal({"5000", "diag", "20", "0", "35", "1,3", "LinearSpring"}, Defaults())
+        Assert.Equal({"7000", "lin", "3", "0", "14", "3,2,1", "LinearSpring"}, Defaults())
+
+        form.sprtype.SelectedIndex = DeclarationForm.SpringKind.DiagonalLightFrame
+        Assert.Equal({"5000", "diag", "20", "0", "35", "1,3", "DiagonalLightFrame"}, Defaults())
     End Sub
 
     <Fact>
@@ -61,12 +64,12 @@ Public Class DeclarationFormTests
     Public Sub AddAndDeleteRowsButRefuseAnErrorDirection()
         AddRow(DeclarationForm.SpringKind.SingleScrew, "X")
         AddRow(DeclarationForm.SpringKind.SingleAngleBracket, "Z")
-        Assert.Equal({"100;scr;12;12;1;SingleScrew;1", "400;hd;20;22;3;SingleAngleBracket;0"}, Cells(form.dectab))
+        Assert.Equal({"100;scr;12;12;1;SingleScrew;1", "800;ang;18;23;3;SingleAngleBracket;0"}, Cells(form.dectab))
 
         form.dectab.ClearSelection()
         form.dectab.Rows(0).Selected = True
         form.delButt.PerformClick()
-        Assert.Equal({"400;hd;20;22;3;SingleAngleBracket;0"}, Cells(form.dectab))
+        Assert.Equal({"800;ang;18;23;3;SingleAngleBracket;0"}, Cells(form.dectab))
 
         Answer("OK")
         AddRow(DeclarationForm.SpringKind.SingleScrew, "XZ")
@@ -91,10 +94,16 @@ Public Class DeclarationFormTests
         Dim reopenedRows() As String = Cells(reopened.dectab)
         reopened.Close()
 
-        Assert.Equal({"100;scr;12;12;1;SingleScrew;1;", "1000;scr;37;53;3,2,1;CompositeHoldDown;0;"}, File.ReadAllLines(saved))
+        Assert.Equal({"100;scr;12;12;1;SingleScrew;1;", "2000;gap;44;52;3,2,1;CompositeHoldDown;0;"}, File.ReadAllLines(saved))
         Assert.Equal(Cells(form.dectab), reopenedRows)
-        Assert.Equal({"** SingleScrew", "*USER ELEMENT,TYPE=U100,NODES=2,COORDINATES=2,PROPERTIES=12,IPROPERTIES=1,VARIABLES=12", "1", "**",
-                      "** CompositeHoldDown", "*USER ELEMENT,TYPE=U1000,NODES=2,COORDINATES=3,PROPERTIES=37,IPROPERTIES=0,VARIABLES=53", "3,2,1", "**"},
+        Assert.Equal({"** SingleScrew", "*USER ELEMENT,TYPE=U100,NODES=2,COORDINATES=1,PROPERTIES=12,IPROPERTIES=1,VARIABLES=12", "1", "**",
+                      "** CompositeHoldDown", "*USER ELEMENT,TYPE=U2000,NODES=2,COORDINATES=3,PROPERTIES=44,IPROPERTIES=0,VARIABLES=52", "3,2,1", "**"},
                      File.ReadAllLines(written))
+
+        ' a cancelled second write leaves the written file as it was
+        AddRow(DeclarationForm.SpringKind.LinearSpring, "XZ")
+        Answer("Cancel")
+        form.writebutt.PerformClick()
+        Assert.Equal(8, File.ReadAllLines(written).Length)
     End Sub
 End Class
