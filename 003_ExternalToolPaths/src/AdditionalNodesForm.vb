@@ -92,19 +92,21 @@ Public Class AdditionalNodesForm
                 nod.Z = d3
             End If
         Else
+            nod.Num = ""
             coord.Text = "Select a wall in the Spring tab"
         End If
     End Sub
     'add copy button
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddCopyButton.Click
         ' Drops the offset × index base and adds index × 10 instead: 2004 with offset 1000 and
-        ' wall 2 becomes 4 + 20 = 24.
+        ' wall 2 becomes 4 + 20 = 24. Without a node found by Search there is nothing to copy.
+        If nod.Num = "" Then Exit Sub
         nodes.Rows.Add(CInt(nod.Num) - CInt(My.Forms.Form1.offsetv.Text) * MeshState.Wall.Index + MeshState.Wall.Index * 10, nod.X, nod.Y, nod.Z)
     End Sub
     Private Sub ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' With no rows in the grid the saved list is left empty.
+        MeshState.Nodes.Clear()
         If nodes.Rows.Count > 0 Then
-            ' With no rows in the grid the saved list is left unchanged.
-            MeshState.Nodes.Clear()
             For k As Integer = 0 To nodes.Rows.Count - 1
                 Dim mynode As New MeshState.NodeRecord
                 ' Non-numeric rows, such as the nset keyword line, keep only their text and no

@@ -18,8 +18,8 @@ Public Class DuplicatesForm
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         For i = 0 To Form1.u.Rows.Count - 1
-            ' Grid row i is read together with u row i, so the grid must keep u's row order.
-            If DuplicateGrid.Rows(i).Cells(6).Value.contains("Not found") Then
+            ' The status is read from u itself, since a sorted grid no longer keeps u's row order.
+            If Form1.u.Rows(i)(6).contains("Not found") Then
                 For j = 0 To Form1.t.Rows.Count - 1
                     ' A t row matches when its first six columns equal those of u row i.
                     If Form1.u.Rows(i)(0) = Form1.t.Rows(j)(0) And Form1.u.Rows(i)(1) = Form1.t.Rows(j)(1) And Form1.u.Rows(i)(2) = Form1.t.Rows(j)(2) And Form1.u.Rows(i)(3) = Form1.t.Rows(j)(3) And Form1.u.Rows(i)(4) = Form1.t.Rows(j)(4) And Form1.u.Rows(i)(5) = Form1.t.Rows(j)(5) Then
@@ -41,7 +41,7 @@ Public Class DuplicatesForm
         ' Any answer but Yes leaves t unchanged.
         If d = DialogResult.Yes Then
             For i = 0 To Form1.u.Rows.Count - 1
-                If DuplicateGrid.Rows(i).Cells(6).Value.contains("duplWarn") Then
+                If Form1.u.Rows(i)(6).contains("duplWarn") Then
                     For j = 0 To Form1.t.Rows.Count - 1
                         If Form1.u.Rows(i)(0) = Form1.t.Rows(j)(0) And Form1.u.Rows(i)(1) = Form1.t.Rows(j)(1) And Form1.u.Rows(i)(2) = Form1.t.Rows(j)(2) And Form1.u.Rows(i)(3) = Form1.t.Rows(j)(3) And Form1.u.Rows(i)(4) = Form1.t.Rows(j)(4) And Form1.u.Rows(i)(5) = Form1.t.Rows(j)(5) Then
                             Form1.t.Rows.RemoveAt(j)

@@ -18,14 +18,14 @@ Public Class SpringErrorsForm
 
         For i As Integer = 0 To My.Forms.Form1.ak.Count - 1
             errt.Rows.Add(My.Forms.Form1.t.Rows(My.Forms.Form1.ak(i))(0), My.Forms.Form1.t.Rows(My.Forms.Form1.ak(i))(1), My.Forms.Form1.t.Rows(My.Forms.Form1.ak(i))(2), My.Forms.Form1.t.Rows(My.Forms.Form1.ak(i))(3), My.Forms.Form1.t.Rows(My.Forms.Form1.ak(i))(4), My.Forms.Form1.t.Rows(My.Forms.Form1.ak(i))(5))
+            errt.Rows(errt.Rows.Count - 1).Tag = i
         Next
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         For i As Integer = 0 To errt.SelectedRows.Count - 1
-            ' Grid row indexes line up with positions in ak because rows are added in ak order and
-            ' users cannot add or delete rows.
-            Dim line As Integer = errt.SelectedRows(i).Index
+            ' Each grid row keeps its position in ak as its Tag, which sorting the grid keeps.
+            Dim line As Integer = errt.SelectedRows(i).Tag
             ' Type must split into at least two non-empty parts on backslashes. For "A\B", st(1)
             ' is "B", which keys aj, and the result is aj("B") & "\B".
             Dim st() As String = My.Forms.Form1.t.Rows(My.Forms.Form1.ak(line))("Type").ToString.Split("\".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
@@ -33,7 +33,7 @@ Public Class SpringErrorsForm
             My.Forms.Form1.t.Rows(My.Forms.Form1.ak(line))(1) = sst
             errt.SelectedRows(i).Cells("Type").Value = sst
             For c As Integer = 0 To errt.Columns.Count - 1
-                errt.Rows(line).Cells(c).Style.BackColor = Color.Green
+                errt.SelectedRows(i).Cells(c).Style.BackColor = Color.Green
             Next
         Next
         ' Clearing the selection makes the green rows visible, since the selection colour would

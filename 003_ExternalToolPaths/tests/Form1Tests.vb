@@ -113,6 +113,8 @@ Public Class Form1Tests
         Dim errors As DuplicatesForm = Forms.DuplicatesForm
         Assert.Equal({"4", "2"}, {errors.numspr.Text, errors.nodenotf.Text})
 
+        'sorted by status, the grid's rows no longer stand in u's order
+        errors.DuplicateGrid.Sort(errors.DuplicateGrid.Columns(6), ComponentModel.ListSortDirection.Ascending)
         errors.Button2.PerformClick()
 
         Assert.True(errors.IsDisposed)
@@ -137,13 +139,19 @@ Public Class Form1Tests
     <Fact>
     Public Sub SpringErrorsCorrectTheSelectedTypeToItsGroup()
         CheckSprings()
+        Forms.SpringErrorsForm.Close()
+        main.t.Rows.Add("4", "ang\b", "top", "2001", "2002", "2")
+        main.F()
         Dim errors As SpringErrorsForm = Forms.SpringErrorsForm
-        errors.errt.Rows(0).Selected = True
+        'sorted by Shift from the highest, the grid shows t's row 6 before row 1
+        errors.errt.Sort(errors.errt.Columns("Shift"), ComponentModel.ListSortDirection.Descending)
+        errors.errt.ClearSelection()
+        errors.errt.Rows(1).Selected = True
 
         errors.Button1.PerformClick()
 
-        Assert.Equal("scr\a", main.t.Rows(1)("Type"))
-        Assert.Equal("scr\a", errors.errt.Rows(0).Cells("Type").Value)
+        Assert.Equal({"scr\a", "ang\b"}, {main.t.Rows(1)("Type"), main.t.Rows(6)("Type")})
+        Assert.Equal("scr\a", errors.errt.Rows(1).Cells("Type").Value)
     End Sub
 
     <Fact>
