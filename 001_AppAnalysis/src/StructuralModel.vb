@@ -11,7 +11,7 @@ Public Class StructuralModel
     Public Elements As New Dictionary(Of Integer, Element)()
     Public NodeLabels As New Dictionary(Of Integer, String)()
     Public ElementLabels As New Dictionary(Of Integer, String)()
-    Public Recorders As New Dictionary(Of String, Connection)()
+    Public Recorders As New Dictionary(Of String, Recorder)()
 
     Public Sub Reset()
         Settings = New ModelInfo()
@@ -261,8 +261,8 @@ Public Class StructuralModel
                     If (partition(0) = "recorder") Then
                         'node recorder
                         If partition(1).ToUpper() = "NODE" Then
-                            Dim tmpRec As New Connection()
-                            tmpRec.Host = "node"
+                            Dim tmpRec As New Recorder()
+                            tmpRec.Kind = "node"
                             ' Token 3 is the output file name that follows "-file". It is also the
                             ' key in Recorders, so two recorders writing the same file throw.
                             tmpRec.Path = partition(3)
@@ -280,7 +280,7 @@ Public Class StructuralModel
                                             ' Every numeric token after "-dof", up to the end of
                                             ' the line, is taken as a dof. Numbers belonging to
                                             ' options placed after "-dof" would be collected too.
-                                            tmpRec.Marks.Add(partition(m))
+                                            tmpRec.Dofs.Add(partition(m))
                                         End If
                                     Next
                                     Exit For
@@ -291,10 +291,10 @@ Public Class StructuralModel
                             For k = 0 To partition.Length - 1
                                 If partition(k).ToLower = "-noderange" Then
                                     marker = k
-                                    ' Offset and Length hold the first and last id of the range;
+                                    ' RangeStart and RangeEnd hold the first and last id of the range;
                                     ' both ends are used inclusively.
-                                    tmpRec.Offset = CInt(partition(k + 1))
-                                    tmpRec.Length = CInt(partition(k + 2))
+                                    tmpRec.RangeStart = CInt(partition(k + 1))
+                                    tmpRec.RangeEnd = CInt(partition(k + 2))
                                     Exit For
                                 End If
                             Next
@@ -306,10 +306,10 @@ Public Class StructuralModel
                             For k = 0 To partition.Length - 1
                                 If partition(k).ToLower = "-node" Then
                                     For m = 1 To marker - k - 1
-                                        tmpRec.Timestamps.Add(partition(k + m))
+                                        tmpRec.Ids.Add(partition(k + m))
                                     Next
                                 ElseIf partition(k).ToLower = "-time" Then
-                                    tmpRec.IsEnabled = True
+                                    tmpRec.HasTime = True
                                 End If
                             Next
 
@@ -317,36 +317,36 @@ Public Class StructuralModel
                             If partition(partition.Length - 1).ToLower = "disp" Then
                                 ' The response type is the last token. An eigenvector recorder
                                 ' instead ends with a quoted pair such as "eigen 2", and its
-                                ' second token gives the mode in Total once the closing quote is
+                                ' second token gives the mode in Mode once the closing quote is
                                 ' removed.
-                                tmpRec.Name = "displacements"
+                                tmpRec.Entity = "displacements"
                             ElseIf partition(partition.Length - 1).ToLower = "accel" Then
-                                tmpRec.Name = "accelerations"
+                                tmpRec.Entity = "accelerations"
                             ElseIf partition(partition.Length - 1).ToLower = "reaction" Then
-                                tmpRec.Name = "reactions"
+                                tmpRec.Entity = "reactions"
                             ElseIf partition(partition.Length - 2).ToLower.StartsWith("""eigen") Then
-                                tmpRec.Name = "eigenvectors"
-                                tmpRec.Total = partition(partition.Length - 1).TrimEnd(""""c)
+                                tmpRec.Entity = "eigenvectors"
+                                tmpRec.Mode = partition(partition.Length - 1).TrimEnd(""""c)
                             Else
-                                tmpRec.Name = "unk"
+                                tmpRec.Entity = "unk"
                             End If
 
                             Recorders.Add(tmpRec.Path, tmpRec)
 
                         ElseIf partition(1).ToUpper() = "ELEMENT" Then
-                            Dim tmpRec As New Connection()
-                            tmpRec.Host = "element"
+                            Dim tmpRec As New Recorder()
+                            tmpRec.Kind = "element"
                             tmpRec.Path = partition(3)
 
                             Dim marker As Integer = 0
                             'get elerange
                             For k = 0 To partition.Length - 1
-                                ' Offset and Length are the first and last element id, both
+                                ' RangeStart and RangeEnd are the first and last element id, both
                                 ' inclusive.
                                 If partition(k).ToLower = "-elerange" Then
                                     marker = k
-                                    tmpRec.Offset = CInt(partition(k + 1))
-                                    tmpRec.Length = CInt(partition(k + 2))
+                                    tmpRec.RangeStart = CInt(partition(k + 1))
+                                    tmpRec.RangeEnd = CInt(partition(k + 2))
                                     Exit For
                                 End If
                             Next
@@ -355,20 +355,20 @@ Public Class StructuralModel
 
                             For k = 0 To partition.Length - 1
                                 If partition(k).ToLower = "-time" Then
-                                    tmpRec.IsEnabled = True
+                                    tmpRec.HasTime = True
                                 ElseIf partition(k).ToLower = "-ele" Then
                                     ' The ids run up to the response word, the last token.
                                     For m = 1 To partition.Length - k - 2
-                                        tmpRec.Timestamps.Add(partition(k + m))
+                                        tmpRec.Ids.Add(partition(k + m))
                                     Next
                                 End If
                             Next
 
                             'get dataentity
                             If partition(partition.Length - 1).ToLower = "force" Then
-                                tmpRec.Name = "forces"
+                                tmpRec.Entity = "forces"
                             Else
-                                tmpRec.Name = "unk"
+                                tmpRec.Entity = "unk"
                             End If
 
                             Recorders.Add(tmpRec.Path, tmpRec)
@@ -538,33 +538,33 @@ Public Class StructuralModel
         Dim header As String = ""
         Dim components As String = ""
         If Recorders.ContainsKey(recorderName) Then
-            Dim rec As Connection = Recorders(recorderName)
+            Dim rec As Recorder = Recorders(recorderName)
             header = "Step;"
             components = ";"
             Dim separators As String = ""
             Dim labels As String = ""
 
-            If rec.Host = "node" Then
-                For k = 1 To rec.Marks.Count
+            If rec.Kind = "node" Then
+                For k = 1 To rec.Dofs.Count
                     separators = separators + ";"
                 Next
-                labels = FormatDofComponents(Settings.DofCount, rec.Name, rec.Marks)
+                labels = FormatDofComponents(Settings.DofCount, rec.Entity, rec.Dofs)
                 ' Ids in the range that have no node get no columns.
-                For nodeId = rec.Offset To rec.Length
+                For nodeId = rec.RangeStart To rec.RangeEnd
                     If Nodes.ContainsKey(nodeId) Then
-                        header = header & rec.Host & " " & nodeId & separators
+                        header = header & rec.Kind & " " & nodeId & separators
                         components = components & labels
                     End If
                 Next
             Else
-                For elemId = rec.Offset To rec.Length
+                For elemId = rec.RangeStart To rec.RangeEnd
                     If Elements.ContainsKey(elemId) Then
                         ' Two-node elements get two blocks of columns, one per end; four-node
                         ' elements get four blocks of six.
                         If Elements(elemId).NodeIds.Count = 2 Then
                             If Settings.DofCount = 6 Then
                                 separators = ";;;;;;"
-                                If rec.Name = "forces" Then
+                                If rec.Entity = "forces" Then
                                     labels = "PX;PY;PZ;MX;MY;MZ;"
                                 Else
                                     labels = ";;;;;;"
@@ -574,7 +574,7 @@ Public Class StructuralModel
 
                             ElseIf Settings.DofCount = 3 Then
                                 separators = ";;;"
-                                If rec.Name = "forces" Then
+                                If rec.Entity = "forces" Then
                                     labels = "PX;PY;MZ;"
                                 Else
                                     labels = ";;;"
@@ -584,7 +584,7 @@ Public Class StructuralModel
 
                             Else
                                 separators = ";"
-                                If rec.Name = "forces" Then
+                                If rec.Entity = "forces" Then
                                     labels = "P;"
                                 Else
                                     labels = ";"
@@ -594,7 +594,7 @@ Public Class StructuralModel
                             End If
                         ElseIf Elements(elemId).NodeIds.Count = 4 Then
                             separators = ";;;;;;"
-                            If rec.Name = "forces" Then
+                            If rec.Entity = "forces" Then
                                 labels = "PX;PY;PZ;MX;MY;MZ;"
                             Else
                                 labels = ";;;;;;"
@@ -602,7 +602,7 @@ Public Class StructuralModel
                             separators = separators & separators & separators & separators
                             labels = labels & labels & labels & labels
                         End If
-                        header = header & rec.Host & " " & elemId & separators
+                        header = header & rec.Kind & " " & elemId & separators
                         components = components & labels
                     End If
 
@@ -616,12 +616,12 @@ Public Class StructuralModel
     End Function
 
     Public Sub AssignRecorderLines(recorderName As String, ByRef lines As List(Of String))
-        For Each rec As Connection In Recorders.Values
+        For Each rec As Recorder In Recorders.Values
             ' Only the stored path is lowercased, so recorderName must be passed in lower case to
             ' match. Only the first match receives the list, and it gets the caller's list object,
             ' not a copy.
             If rec.Path.ToLower = recorderName Then
-                rec.Tags = lines
+                rec.Lines = lines
                 Exit For
             End If
         Next
@@ -688,18 +688,18 @@ Public Class StructuralModel
                 Dim c1, c2, c3, idx, tm As Long
 
 
-                For Each rec As Connection In Recorders.Values
+                For Each rec As Recorder In Recorders.Values
                     ' List.Find returns the matching value itself, or 0 when that dof is absent, so
                     ' c1, c2 and c3 are 1, 2 and 3 when present and also serve as column offsets.
-                    c1 = (rec.Marks.Find(Function(value As Integer) value = 1))
-                    c2 = (rec.Marks.Find(Function(value As Integer) value = 2))
-                    c3 = (rec.Marks.Find(Function(value As Integer) value = 3))
-                    tm = rec.Marks.Count
+                    c1 = (rec.Dofs.Find(Function(value As Integer) value = 1))
+                    c2 = (rec.Dofs.Find(Function(value As Integer) value = 2))
+                    c3 = (rec.Dofs.Find(Function(value As Integer) value = 3))
+                    tm = rec.Dofs.Count
                     ' Vector data needs dofs 1, 2 and 3; a recorder without all three is reported on
                     ' the console and gets no data blocks.
                     If c1 > 0 And c2 > 0 And c3 > 0 Then
-                        For i As Integer = 0 To rec.Tags.Count - 1
-                            line = rec.Tags.Item(i)
+                        For i As Integer = 0 To rec.Lines.Count - 1
+                            line = rec.Lines.Item(i)
 
                             idx = 0
 
@@ -708,10 +708,10 @@ Public Class StructuralModel
 
                             ' One data block is written per output line, that is, per recorded step.
                             writer.WriteLine("$NodeData")
-                            If rec.Name <> "eigenvectors" Then
-                                writer.WriteLine(1 & vbCrLf & """" & rec.Host & rec.Name & """")
+                            If rec.Entity <> "eigenvectors" Then
+                                writer.WriteLine(1 & vbCrLf & """" & rec.Kind & rec.Entity & """")
                             Else
-                                writer.WriteLine(1 & vbCrLf & """" & rec.Host & rec.Name & "Mode : " & rec.Total & """")
+                                writer.WriteLine(1 & vbCrLf & """" & rec.Kind & rec.Entity & "Mode : " & rec.Mode & """")
                             End If
 
                             ' One real tag: the time value from the first column of this output line.
@@ -719,7 +719,7 @@ Public Class StructuralModel
 
                             ' Only ids in the range that exist as nodes are counted, and the output
                             ' columns are taken to hold exactly those nodes in ascending id order.
-                            For ti As Integer = rec.Offset To rec.Length
+                            For ti As Integer = rec.RangeStart To rec.RangeEnd
                                 If Nodes.ContainsKey(ti) Then idx += 1
                             Next
 
@@ -728,12 +728,12 @@ Public Class StructuralModel
                             writer.WriteLine(3 & vbCrLf & i & vbCrLf & 3 & vbCrLf & idx)
 
                             idx = 0
-                            For ti As Integer = rec.Offset To rec.Length
+                            For ti As Integer = rec.RangeStart To rec.RangeEnd
                                 If Nodes.ContainsKey(ti) Then
                                     ' Column 0 of each output line is the time, followed by tm values
-                                    ' per node in Marks order, so dof d of the idx-th node sits at
+                                    ' per node in Dofs order, so dof d of the idx-th node sits at
                                     ' column idx * tm + d. With tm = 6, the second node's X, Y and Z
-                                    ' are columns 7, 8 and 9. This holds only while Marks begins 1, 2,
+                                    ' are columns 7, 8 and 9. This holds only while Dofs begins 1, 2,
                                     ' 3.
                                     writer.WriteLine(ti & " " _
                                                 & partition(idx * tm + c1) & " " _
@@ -864,9 +864,9 @@ Public Class StructuralModel
         Dim total As Long = Recorders.Count
         If Not Recorders.Count = 0 Then
             Dim index As Long = 0
-            For Each rec As Connection In Recorders.Values
+            For Each rec As Recorder In Recorders.Values
                 index += 1
-                Console.WriteLine(String.Format("Recorder {0}: {1} {2}-{3} {4}", index, rec.Path, rec.Offset, rec.Length, rec.Name))
+                Console.WriteLine(String.Format("Recorder {0}: {1} {2}-{3} {4}", index, rec.Path, rec.RangeStart, rec.RangeEnd, rec.Entity))
             Next
         Else
             Console.WriteLine("No recorders found!")
@@ -884,28 +884,28 @@ Public Class StructuralModel
         Dim answer As String
 
         Do
-            Dim rec As New Connection
+            Dim rec As New Recorder
             Console.WriteLine("New recorder: Entity? 1-node 2-element")
             answer = Console.ReadLine
             If answer = "1" Then 'node recorders
                 rec.Path = "Node"
-                rec.Host = "node"
+                rec.Kind = "node"
                 Console.WriteLine("Node Recorder: Type? 1-displ 2-accel 3-reactions 4-eigenv")
                 answer = Console.ReadLine
                 If answer = "1" Then
                     rec.Path = rec.Path & "Displacements.out"
-                    rec.Name = "displacements"
+                    rec.Entity = "displacements"
                 ElseIf answer = "2" Then
                     rec.Path = rec.Path & "Accelerations.out"
-                    rec.Name = "accelerations"
+                    rec.Entity = "accelerations"
                 ElseIf answer = "3" Then
                     rec.Path = rec.Path & "Reactions.out"
-                    rec.Name = "reactions"
+                    rec.Entity = "reactions"
                 ElseIf answer = "4" Then
-                    rec.Name = "eigenvectors"
+                    rec.Entity = "eigenvectors"
                     Console.WriteLine("NodeEigenvector Recorder: Mode?")
                     Dim mode As Long = Console.ReadLine
-                    rec.Total = mode
+                    rec.Mode = mode
                     ' Mode 2, for example, gives "NodeEigenvectors002.out".
                     rec.Path = rec.Path & String.Format("Eigenvectors{0:D3}.out", mode)
                 Else
@@ -914,23 +914,23 @@ Public Class StructuralModel
                     GoTo errorhandling
                 End If
                 Console.WriteLine("Node Recorder: start?")
-                rec.Offset = Console.ReadLine
+                rec.RangeStart = Console.ReadLine
                 Console.WriteLine("Node Recorder: end?")
-                rec.Length = Console.ReadLine
+                rec.RangeEnd = Console.ReadLine
 
                 ' Node recorders always record all six dofs, so WriteMeshFile finds dofs 1 to 3
                 ' and reads six columns per node.
-                rec.Marks.AddRange({1, 2, 3, 4, 5, 6})
+                rec.Dofs.AddRange({1, 2, 3, 4, 5, 6})
                 Recorders.Add(rec.Path, rec)
 
             ElseIf answer = "2" Then 'elem recorders
                 rec.Path = "ElementForces.out"
-                rec.Host = "element"
-                rec.Name = "forces"
+                rec.Kind = "element"
+                rec.Entity = "forces"
                 Console.WriteLine("ElementForces Recorder: start?")
-                rec.Offset = Console.ReadLine
+                rec.RangeStart = Console.ReadLine
                 Console.WriteLine("ElementForces Recorder: end?")
-                rec.Length = Console.ReadLine
+                rec.RangeEnd = Console.ReadLine
 
                 ' Element recorders get no dof marks.
                 Recorders.Add(rec.Path, rec)
@@ -947,7 +947,7 @@ errorhandling:
     End Sub
 
     ''' <summary>
-    ''' For each recorder, reads its output file and keeps the raw lines in Tags, which
+    ''' For each recorder, reads its output file and keeps the raw lines in Lines, which
     ''' WriteMeshFile reads. Then writes path &amp; ".csv" with the header and each line's
     ''' whitespace-separated values joined by ';'. A missing output file throws and stops the
     ''' remaining recorders.
@@ -955,14 +955,14 @@ errorhandling:
     Public Sub ExportRecorderCsv()
         Dim text As String
 
-        For Each rec As Connection In Recorders.Values
+        For Each rec As Recorder In Recorders.Values
             Dim lines As New List(Of String)
             Dim reader As New IO.StreamReader(rec.Path)
             While reader.Peek() <> -1
                 lines.Add(reader.ReadLine())
             End While
             reader.Close()
-            rec.Tags = lines
+            rec.Lines = lines
 
             text = BuildRecorderHeader(rec.Path)
             Dim writer As New IO.StreamWriter(rec.Path & ".csv")

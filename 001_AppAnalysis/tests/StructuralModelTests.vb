@@ -105,15 +105,15 @@ recorder Element -file def.out -eleRange 6 6 deformation"
         Assert.Equal("rotSpring2Dir", model.Elements(7).ElementType)
         Assert.Equal({2, 4}, model.Elements(7).NodeIds)
 
-        Dim disp As Connection = model.Recorders("disp.out")
-        Assert.Equal({"node", "displacements", "1-4"}, {disp.Host, disp.Name, disp.Offset & "-" & disp.Length})
-        Assert.Equal({1L, 2L, 3L, 4L, 5L, 6L}, disp.Marks)
-        Assert.True(disp.IsEnabled)
-        Assert.Equal("reactions", model.Recorders("react.out").Name)
-        Assert.Equal(2L, model.Recorders("eig.out").Total)
-        Dim forces As Connection = model.Recorders("forces.out")
-        Assert.Equal({"element", "forces", "6-7"}, {forces.Host, forces.Name, forces.Offset & "-" & forces.Length})
-        Assert.Equal("unk", model.Recorders("def.out").Name)
+        Dim disp As Recorder = model.Recorders("disp.out")
+        Assert.Equal({"node", "displacements", "1-4"}, {disp.Kind, disp.Entity, disp.RangeStart & "-" & disp.RangeEnd})
+        Assert.Equal({1L, 2L, 3L, 4L, 5L, 6L}, disp.Dofs)
+        Assert.True(disp.HasTime)
+        Assert.Equal("reactions", model.Recorders("react.out").Entity)
+        Assert.Equal(2L, model.Recorders("eig.out").Mode)
+        Dim forces As Recorder = model.Recorders("forces.out")
+        Assert.Equal({"element", "forces", "6-7"}, {forces.Kind, forces.Entity, forces.RangeStart & "-" & forces.RangeEnd})
+        Assert.Equal("unk", model.Recorders("def.out").Entity)
 
         Dim printed As String = Talk("", Sub() Assert.Equal(5L, model.ListRecorders()))
         Assert.Contains("Recorder 4: forces.out 6-7 forces", printed)
@@ -128,7 +128,7 @@ node 1 $L $Lw 0.0
 recorder Element -file f.out -time -ele 6 7 force")
 
         Assert.Equal({3.0, 5.0}, {model.Nodes(1).X, model.Nodes(1).Y})
-        Assert.Equal({"6", "7"}, model.Recorders("f.out").Timestamps)
+        Assert.Equal({"6", "7"}, model.Recorders("f.out").Ids)
     End Sub
 
     <Fact>
@@ -143,13 +143,13 @@ recorder Element -file f.out -time -ele 6 7 force")
 
         Assert.Contains("No recorders found!", printed)
         Assert.Equal({"NodeDisplacements.out", "NodeEigenvectors002.out", "ElementForces.out"}, model.Recorders.Keys)
-        Dim eigen As Connection = model.Recorders("NodeEigenvectors002.out")
-        Assert.Equal({"eigenvectors", "1-2"}, {eigen.Name, eigen.Offset & "-" & eigen.Length})
-        Assert.Equal(2L, eigen.Total)
-        Assert.Equal(6, eigen.Marks.Count)
-        Dim forces As Connection = model.Recorders("ElementForces.out")
-        Assert.Equal({"element", "forces", "1-3"}, {forces.Host, forces.Name, forces.Offset & "-" & forces.Length})
-        Assert.Empty(forces.Marks)
+        Dim eigen As Recorder = model.Recorders("NodeEigenvectors002.out")
+        Assert.Equal({"eigenvectors", "1-2"}, {eigen.Entity, eigen.RangeStart & "-" & eigen.RangeEnd})
+        Assert.Equal(2L, eigen.Mode)
+        Assert.Equal(6, eigen.Dofs.Count)
+        Dim forces As Recorder = model.Recorders("ElementForces.out")
+        Assert.Equal({"element", "forces", "1-3"}, {forces.Kind, forces.Entity, forces.RangeStart & "-" & forces.RangeEnd})
+        Assert.Empty(forces.Dofs)
     End Sub
 
     <Fact>
@@ -231,10 +231,10 @@ recorder Element -file f.out -eleRange 1 1 force")
         Dim lines As New List(Of String)({"0.1 1 2 3"})
 
         model.AssignRecorderLines("Disp.out", lines)
-        Assert.Empty(model.Recorders("Disp.out").Tags)
+        Assert.Empty(model.Recorders("Disp.out").Lines)
         model.AssignRecorderLines("disp.out", lines)
 
-        Assert.Same(lines, model.Recorders("Disp.out").Tags)
+        Assert.Same(lines, model.Recorders("Disp.out").Lines)
     End Sub
 
     <Fact>
