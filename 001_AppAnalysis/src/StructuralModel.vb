@@ -63,7 +63,7 @@ Public Class StructuralModel
         variables = New Dictionary(Of String, Double)()
         For j = 0 To cleaned.Count - 1
             'get the partition of the current line
-            Dim partition() As String = (cleaned(j)).Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+            Dim partition() As String = cleaned(j).Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
             If partition.Length > 2 Then
                 ' Collects "set name value" pairs. Values given as an "[expr" expression are not
                 ' evaluated.
@@ -105,7 +105,7 @@ Public Class StructuralModel
         For j = 0 To cleaned.Count - 1
             If Not String.IsNullOrEmpty(cleaned(j)) Then
                 'get the partition of the current line
-                Dim partition() As String = (cleaned(j)).Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+                Dim partition() As String = cleaned(j).Split(" ".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
 
                 'Move to next line if this is not an recognized command
                 If partition.Length > 0 Then
@@ -162,26 +162,26 @@ Public Class StructuralModel
 
                     'Fix
                     If (partition(0) = "fix") Then
-                        Dim tmpFix As Integer = partition(1)
+                        Dim nodeId As Integer = partition(1)
                         ' Reads DofCount flags starting at token 2, and flag p maps to restraint p
                         ' - 2. For example, "fix 3 1 1 0" with DofCount 3 restrains dofs 0 and 1
                         ' of node 3. The node must already exist. IsFixed is set even if every
                         ' flag is 0.
                         For p = 2 To Settings.DofCount + 1
-                            Nodes.Item(tmpFix).IsFixed = True
+                            Nodes.Item(nodeId).IsFixed = True
                             If CInt(partition(p)) = 1 Then
-                                Nodes.Item(tmpFix).Restraints(p - 2) = True
+                                Nodes.Item(nodeId).Restraints(p - 2) = True
                             End If
                         Next
                     End If
 
                     'FixZ
                     If (partition(0) = "fixZ") Then
-                        Dim tmpFix As Double = partition(1)
+                        Dim z As Double = partition(1)
                         For Each kvp As KeyValuePair(Of Integer, Node) In Nodes
                             ' This is an exact floating-point comparison: only already defined
                             ' nodes whose Z equals the given value exactly are restrained.
-                            If kvp.Value.Z = tmpFix Then
+                            If kvp.Value.Z = z Then
                                 kvp.Value.IsFixed = True
                                 For p = 2 To Settings.DofCount + 1
                                     If CInt(partition(p)) = 1 Then
@@ -387,7 +387,7 @@ Public Class StructuralModel
     ''' moment names with M instead. For example, DofCount 6, "reactions" and {1, 2, 3} give
     ''' "PX;PY;PZ;". Unknown entities give an empty column per dof.
     ''' </summary>
-    Public Function FormatDofComponents(dofCount As Integer, entity As String, dofs As List(Of Long)) As Object
+    Public Function FormatDofComponents(dofCount As Integer, entity As String, dofs As List(Of Long)) As String
         Dim result As String = ""
         If dofCount = 6 Then
             'model is 3D
@@ -634,7 +634,6 @@ Public Class StructuralModel
             ' ".msh" is appended to fileName, and an existing file of that name is overwritten.
             Using writer As New IO.StreamWriter(fileName & ".msh")
 
-                'saveTotal as string
                 Dim header As String
                 'saves a line as string for usage
                 Dim line As String
@@ -685,16 +684,16 @@ Public Class StructuralModel
                 Next
                 writer.WriteLine("$EndElements")
 
-                Dim c1, c2, c3, idx, tm As Long
+                Dim c1, c2, c3, idx, valuesPerNode As Long
 
 
                 For Each rec As Recorder In Recorders.Values
                     ' List.Find returns the matching value itself, or 0 when that dof is absent, so
                     ' c1, c2 and c3 are 1, 2 and 3 when present and also serve as column offsets.
-                    c1 = (rec.Dofs.Find(Function(value As Integer) value = 1))
-                    c2 = (rec.Dofs.Find(Function(value As Integer) value = 2))
-                    c3 = (rec.Dofs.Find(Function(value As Integer) value = 3))
-                    tm = rec.Dofs.Count
+                    c1 = rec.Dofs.Find(Function(value As Integer) value = 1)
+                    c2 = rec.Dofs.Find(Function(value As Integer) value = 2)
+                    c3 = rec.Dofs.Find(Function(value As Integer) value = 3)
+                    valuesPerNode = rec.Dofs.Count
                     ' Vector data needs dofs 1, 2 and 3; a recorder without all three is reported on
                     ' the console and gets no data blocks.
                     If c1 > 0 And c2 > 0 And c3 > 0 Then
@@ -719,8 +718,8 @@ Public Class StructuralModel
 
                             ' Only ids in the range that exist as nodes are counted, and the output
                             ' columns are taken to hold exactly those nodes in ascending id order.
-                            For ti As Integer = rec.RangeStart To rec.RangeEnd
-                                If Nodes.ContainsKey(ti) Then idx += 1
+                            For nodeId As Integer = rec.RangeStart To rec.RangeEnd
+                                If Nodes.ContainsKey(nodeId) Then idx += 1
                             Next
 
                             ' Integer tags: the step index, three components per entry, and the number
@@ -728,17 +727,17 @@ Public Class StructuralModel
                             writer.WriteLine(3 & vbCrLf & i & vbCrLf & 3 & vbCrLf & idx)
 
                             idx = 0
-                            For ti As Integer = rec.RangeStart To rec.RangeEnd
-                                If Nodes.ContainsKey(ti) Then
-                                    ' Column 0 of each output line is the time, followed by tm values
-                                    ' per node in Dofs order, so dof d of the idx-th node sits at
-                                    ' column idx * tm + d. With tm = 6, the second node's X, Y and Z
-                                    ' are columns 7, 8 and 9. This holds only while Dofs begins 1, 2,
-                                    ' 3.
-                                    writer.WriteLine(ti & " " _
-                                                & partition(idx * tm + c1) & " " _
-                                                & partition(idx * tm + c2) & " " _
-                                                & partition(idx * tm + c3))
+                            For nodeId As Integer = rec.RangeStart To rec.RangeEnd
+                                If Nodes.ContainsKey(nodeId) Then
+                                    ' Column 0 of each output line is the time, followed by
+                                    ' valuesPerNode values per node in Dofs order, so dof d of the
+                                    ' idx-th node sits at column idx * valuesPerNode + d. With
+                                    ' valuesPerNode = 6, the second node's X, Y and Z are columns 7,
+                                    ' 8 and 9. This holds only while Dofs begins 1, 2, 3.
+                                    writer.WriteLine(nodeId & " " _
+                                                & partition(idx * valuesPerNode + c1) & " " _
+                                                & partition(idx * valuesPerNode + c2) & " " _
+                                                & partition(idx * valuesPerNode + c3))
                                     idx += 1
                                 End If
                             Next
@@ -861,7 +860,6 @@ Public Class StructuralModel
     ''' Prints the recorders numbered from 1 and returns how many there are, 0 when there are none.
     ''' </summary>
     Public Function ListRecorders() As Long
-        Dim total As Long = Recorders.Count
         If Not Recorders.Count = 0 Then
             Dim index As Long = 0
             For Each rec As Recorder In Recorders.Values
@@ -871,7 +869,7 @@ Public Class StructuralModel
         Else
             Console.WriteLine("No recorders found!")
         End If
-        Return total
+        Return Recorders.Count
     End Function
 
     ''' <summary>
@@ -911,7 +909,7 @@ Public Class StructuralModel
                 Else
                     ' An invalid type adds nothing and jumps straight to the "another" prompt. An
                     ' entity answer other than 1 or 2 also adds nothing.
-                    GoTo errorhandling
+                    GoTo askAgain
                 End If
                 Console.WriteLine("Node Recorder: start?")
                 rec.RangeStart = Console.ReadLine
@@ -936,7 +934,7 @@ Public Class StructuralModel
                 Recorders.Add(rec.Path, rec)
             End If
 
-errorhandling:
+askAgain:
             Do
                 Console.WriteLine("add another record? y/n")
                 answer = Console.ReadLine

@@ -188,7 +188,7 @@ recorder Element -file f.out -eleRange 1 1 force")
         Assert.Equal({"Step;node 1;;;node 2;;;", ";X;Y;RZ;X;Y;RZ;", "1;1;2;3;4;5;6;"}, File.ReadAllLines("d.out.csv"))
         Assert.Equal(";X;Y;RZ;", File.ReadAllLines("e.out.csv")(1))
         Assert.Equal({"Step;element 1;;;;;;", ";PX;PY;MZ;PX;PY;MZ;"}, File.ReadAllLines("f.out.csv").Take(2))
-        Assert.Equal("X;", CStr(model.FormatDofComponents(2, "eigenvectors", New List(Of Long)({1, 2}))))
+        Assert.Equal("X;", model.FormatDofComponents(2, "eigenvectors", New List(Of Long)({1, 2})))
     End Sub
 
     <Fact>
