@@ -198,46 +198,46 @@ Partial Public Class DeclarationForm
             ' Fields map to columns by position, in the order the save handler writes them:
             ' Unumber, Elset, Props, Svars, DOFseq, Note, IProps. The empty field after the last
             ' ";" is dropped, so a row gets no more values than there are columns.
-            arr = SR.ReadLine.ToString.Split(";".ToCharArray)
+            arr = SR.ReadLine.Split(";".ToCharArray)
             ReDim Preserve arr(dectab.ColumnCount - 1)
             dectab.Rows.Add(arr)
         Loop
         SR.Close()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles saveButt.Click
+    Private Sub saveButt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles saveButt.Click
         savedec.FileName = ""
         savedec.ShowDialog()
         If savedec.FileName = "" Then Exit Sub
-        Dim SR As New IO.StreamWriter(savedec.FileName, False)
-        For ab As Integer = 0 To dectab.Rows.Count - 1
-            Dim ea As String = ""
-            For bc As Integer = 0 To dectab.ColumnCount - 1
+        Dim writer As New IO.StreamWriter(savedec.FileName, False)
+        For row As Integer = 0 To dectab.Rows.Count - 1
+            Dim line As String = ""
+            For col As Integer = 0 To dectab.ColumnCount - 1
                 ' Every cell, including the last, is followed by ";".
-                ea &= dectab.Rows(ab).Cells(bc).Value & ";"
+                line &= dectab.Rows(row).Cells(col).Value & ";"
             Next
-            SR.WriteLine(ea)
+            writer.WriteLine(line)
         Next
-        SR.Close()
+        writer.Close()
     End Sub
 
     Private Sub writebutt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles writebutt.Click
         writedec.FileName = ""
         writedec.ShowDialog()
         If writedec.FileName = "" Then Exit Sub
-        Using ggg As New IO.StreamWriter(writedec.FileName, False)
-            For abc As Integer = 0 To dectab.Rows.Count - 1
-                Dim cba As String = "3"
+        Using writer As New IO.StreamWriter(writedec.FileName, False)
+            For row As Integer = 0 To dectab.Rows.Count - 1
+                Dim coordinates As String = "3"
                 ' Worked numbers: "5" has one character and sets 1, "1,3" has three and sets 2.
                 ' "3,2,1" has five characters and keeps 3.
-                If dectab.Rows(abc).Cells("DOFseq").Value.ToString.Length <= 3 Then cba = "2"
-                If dectab.Rows(abc).Cells("DOFseq").Value.ToString.Length <= 1 Then cba = "1"
-                ggg.WriteLine("** " & dectab.Rows(abc).Cells("Note").Value)
+                If dectab.Rows(row).Cells("DOFseq").Value.ToString.Length <= 3 Then coordinates = "2"
+                If dectab.Rows(row).Cells("DOFseq").Value.ToString.Length <= 1 Then coordinates = "1"
+                writer.WriteLine("** " & dectab.Rows(row).Cells("Note").Value)
                 ' With the index-0 defaults and direction "X" this gives: *USER
                 ' ELEMENT,TYPE=U100,NODES=2,COORDINATES=1,PROPERTIES=12,IPROPERTIES=1,VARIABLES=12
-                ggg.WriteLine("*USER ELEMENT,TYPE=U" & dectab.Rows(abc).Cells("Unumber").Value & ",NODES=2,COORDINATES=" & cba & ",PROPERTIES=" & dectab.Rows(abc).Cells("Props").Value & ",IPROPERTIES=" & dectab.Rows(abc).Cells("IProps").Value & ",VARIABLES=" & dectab.Rows(abc).Cells("Svars").Value)
-                ggg.WriteLine(dectab.Rows(abc).Cells("DOFseq").Value)
-                ggg.WriteLine("**")
+                writer.WriteLine("*USER ELEMENT,TYPE=U" & dectab.Rows(row).Cells("Unumber").Value & ",NODES=2,COORDINATES=" & coordinates & ",PROPERTIES=" & dectab.Rows(row).Cells("Props").Value & ",IPROPERTIES=" & dectab.Rows(row).Cells("IProps").Value & ",VARIABLES=" & dectab.Rows(row).Cells("Svars").Value)
+                writer.WriteLine(dectab.Rows(row).Cells("DOFseq").Value)
+                writer.WriteLine("**")
             Next
         End Using
 
