@@ -97,7 +97,7 @@ Public Class AdditionalNodesForm
         End If
     End Sub
     'add copy button
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddCopyButton.Click
+    Private Sub AddCopyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddCopyButton.Click
         ' Drops the offset × index base and adds index × 10 instead: 2004 with offset 1000 and
         ' wall 2 becomes 4 + 20 = 24. Without a node found by Search there is nothing to copy.
         If nod.Num = "" Then Exit Sub
@@ -132,7 +132,7 @@ Public Class AdditionalNodesForm
     End Sub
 
     'highlight duplicates
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         For i As Integer = 0 To nodes.Rows.Count - 1
             Dim row1 As String = CStr(nodes.Rows(i).Cells(0).Value)
             ' Both rows of a duplicate pair get marked, and marks are never cleared.

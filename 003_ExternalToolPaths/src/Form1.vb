@@ -4,16 +4,16 @@
 ''' </summary>
 Public Class Form1
     'the springs, as typed in the Spring tab
-    Public t As DataTable = SpringTable("Shift", "Type", "Side", "Node1", "Node2", "ToWall")
+    Public SpringTable As DataTable = StringTable("Shift", "Type", "Side", "Node1", "Node2", "ToWall")
     'the mesh errors of the last check
-    Public u As DataTable = SpringTable("Shift", "Type", "Side", "Node1", "Node2", "ToWall", "Status")
-    'indexes into t of the springs whose type names a spring of another group
-    Public ak As New List(Of Integer)()
+    Public MeshErrorTable As DataTable = StringTable("Shift", "Type", "Side", "Node1", "Node2", "ToWall", "Status")
+    'indexes into SpringTable of the springs whose type names a spring of another group
+    Public WrongGroupRows As New List(Of Integer)()
     'spring name -> its group, from the first spring of that name
-    Public aj As New Dictionary(Of String, String)()
+    Public SpringGroups As New Dictionary(Of String, String)()
 
     ' String columns that hold "" where nothing was typed, so no cell is DBNull.
-    Private Shared Function SpringTable(ByVal ParamArray names() As String) As DataTable
+    Private Shared Function StringTable(ByVal ParamArray names() As String) As DataTable
         Dim table As New DataTable()
         For Each name As String In names
             table.Columns.Add(name, GetType(String)).DefaultValue = ""
@@ -22,7 +22,7 @@ Public Class Form1
     End Function
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        springs.DataSource = t
+        springs.DataSource = SpringTable
     End Sub
 
     ' Row k of the walls grid, counted from 1, as a wall.
@@ -57,21 +57,22 @@ Public Class Form1
     End Sub
 
     Private Sub checkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkButton.Click
-        'commit the spring still being typed in the springs grid's new row to t
-        Me.BindingContext(t).EndCurrentEdit()
-        F()
+        'commit the spring still being typed in the springs grid's new row to SpringTable
+        Me.BindingContext(SpringTable).EndCurrentEdit()
+        CheckSprings()
     End Sub
 
     ''' <summary>
-    ''' Checks the springs. u gets each spring with a node that is neither a mesh node of a wall
-    ''' nor an additional node ("Not found"), each later spring on the same two nodes as an earlier
-    ''' one ("duplWarn"), and a row per missing node; ak gets the springs whose "group\name" type
-    ''' has another group than the first spring of that name. Shows the dialogs that have rows.
+    ''' Checks the springs. MeshErrorTable gets each spring with a node that is neither a mesh node
+    ''' of a wall nor an additional node ("Not found"), each later spring on the same two nodes as
+    ''' an earlier one ("duplWarn"), and a row per missing node; WrongGroupRows gets the springs
+    ''' whose "group\name" type has another group than the first spring of that name. Shows the
+    ''' dialogs that have rows.
     ''' </summary>
-    Public Sub F()
-        u.Clear()
-        ak.Clear()
-        aj.Clear()
+    Public Sub CheckSprings()
+        MeshErrorTable.Clear()
+        WrongGroupRows.Clear()
+        SpringGroups.Clear()
 
         'wall k holds the nodes offset * k + 1 to offset * k + (n + 1) * (m + 1)
         Dim offset As Integer = CInt(offsetv.Text)
@@ -90,8 +91,8 @@ Public Class Form1
 
         Dim missing As New List(Of String)()
         Dim pairs As New HashSet(Of String)()
-        For i As Integer = 0 To t.Rows.Count - 1
-            Dim row As DataRow = t.Rows(i)
+        For i As Integer = 0 To SpringTable.Rows.Count - 1
+            Dim row As DataRow = SpringTable.Rows(i)
             Dim found As Boolean = True
             For Each n As String In {CStr(row("Node1")), CStr(row("Node2"))}
                 If Not (IsNumeric(n) AndAlso mesh.Contains(CLng(n))) Then
@@ -100,31 +101,31 @@ Public Class Form1
                 End If
             Next
             If Not found Then
-                u.Rows.Add(row(0), row(1), row(2), row(3), row(4), row(5), "Not found")
+                MeshErrorTable.Rows.Add(row(0), row(1), row(2), row(3), row(4), row(5), "Not found")
             Else
                 'deleting the later ones keeps the first spring on the two nodes
                 Dim n1 As Long = CLng(row("Node1")), n2 As Long = CLng(row("Node2"))
                 If pairs.Contains(n1 & "-" & n2) Then
-                    u.Rows.Add(row(0), row(1), row(2), row(3), row(4), row(5), "duplWarn")
+                    MeshErrorTable.Rows.Add(row(0), row(1), row(2), row(3), row(4), row(5), "duplWarn")
                 End If
                 pairs.Add(n1 & "-" & n2)
                 pairs.Add(n2 & "-" & n1)
             End If
 
-            Dim st() As String = CStr(row("Type")).Split("\".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-            If st.Length >= 2 Then
-                If Not aj.ContainsKey(st(1)) Then
-                    aj.Add(st(1), st(0))
-                ElseIf aj(st(1)) <> st(0) Then
-                    ak.Add(i)
+            Dim parts() As String = CStr(row("Type")).Split("\".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+            If parts.Length >= 2 Then
+                If Not SpringGroups.ContainsKey(parts(1)) Then
+                    SpringGroups.Add(parts(1), parts(0))
+                ElseIf SpringGroups(parts(1)) <> parts(0) Then
+                    WrongGroupRows.Add(i)
                 End If
             End If
         Next
         For Each n As String In missing
-            u.Rows.Add("Not found", "", "", "ND", n, "", "")
+            MeshErrorTable.Rows.Add("Not found", "", "", "ND", n, "", "")
         Next
 
-        If u.Rows.Count > 0 Then DuplicatesForm.Show()
-        If ak.Count > 0 Then SpringErrorsForm.Show()
+        If MeshErrorTable.Rows.Count > 0 Then DuplicatesForm.Show()
+        If WrongGroupRows.Count > 0 Then SpringErrorsForm.Show()
     End Sub
 End Class

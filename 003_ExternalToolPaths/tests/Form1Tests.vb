@@ -43,18 +43,18 @@ Public Class Form1Tests
 
     ' Springs on nodes of wall 1 (1001 to 1015), wall 2 (2001 to 2015), an additional node and
     ' nodes that are not in the mesh, then the check.
-    Private Sub CheckSprings()
+    Private Sub TypeSpringsAndCheck()
         AddWalls()
         Dim extra As New MeshState.NodeRecord
         extra.Num = "24"
         MeshState.Nodes.Add(extra)
-        main.t.Rows.Add("0", "scr\a", "bottom", "1001", "1002", "1")
-        main.t.Rows.Add("0", "hd\a", "bottom", "1002", "1001", "1")
-        main.t.Rows.Add("1", "scr\b", "top", "1001", "9999", "1")
-        main.t.Rows.Add("2", "scr\b", "top", "24", "2015", "2")
-        main.t.Rows.Add("3", "x", "left", "2016", "9999", "2")
-        main.t.Rows.Add("0", "scr\a", "bottom", "1002", "1001", "1")
-        main.F()
+        main.SpringTable.Rows.Add("0", "scr\a", "bottom", "1001", "1002", "1")
+        main.SpringTable.Rows.Add("0", "hd\a", "bottom", "1002", "1001", "1")
+        main.SpringTable.Rows.Add("1", "scr\b", "top", "1001", "9999", "1")
+        main.SpringTable.Rows.Add("2", "scr\b", "top", "24", "2015", "2")
+        main.SpringTable.Rows.Add("3", "x", "left", "2016", "9999", "2")
+        main.SpringTable.Rows.Add("0", "scr\a", "bottom", "1002", "1001", "1")
+        main.CheckSprings()
     End Sub
 
     <Fact>
@@ -72,16 +72,16 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub CheckFindsMissingNodesDuplicatesAndTypesOfAnotherGroup()
-        CheckSprings()
+        TypeSpringsAndCheck()
 
         Assert.Equal({"0;hd\a;bottom;1002;1001;1;duplWarn",
                       "1;scr\b;top;1001;9999;1;Not found",
                       "3;x;left;2016;9999;2;Not found",
                       "0;scr\a;bottom;1002;1001;1;duplWarn",
                       "Not found;;;ND;9999;;",
-                      "Not found;;;ND;2016;;"}, Rows(main.u))
-        Assert.Equal({1}, main.ak)
-        Assert.Equal("scr", main.aj("b"))
+                      "Not found;;;ND;2016;;"}, Rows(main.MeshErrorTable))
+        Assert.Equal({1}, main.WrongGroupRows)
+        Assert.Equal("scr", main.SpringGroups("b"))
         Assert.True(Forms.DuplicatesForm.Visible)
         Assert.True(Forms.SpringErrorsForm.Visible)
     End Sub
@@ -91,8 +91,8 @@ Public Class Form1Tests
     <Fact>
     Public Sub CheckTakesTheSpringStillBeingTyped()
         AddWalls()
-        Dim cm As CurrencyManager = CType(main.BindingContext(main.t), CurrencyManager)
-        'entering the new row, the grid adds a pending row to t's binding
+        Dim cm As CurrencyManager = CType(main.BindingContext(main.SpringTable), CurrencyManager)
+        'entering the new row, the grid adds a pending row to SpringTable's binding
         main.springs.CurrentCell = main.springs.Rows(main.springs.NewRowIndex).Cells(1)
         Dim typed As DataRowView = CType(cm.Current, DataRowView)
         Dim cells() As String = {"0", "grpA\scr1", "bottom", "1001", "9999", "1"}
@@ -101,56 +101,56 @@ Public Class Form1Tests
         Next
 
         main.checkButton.PerformClick()
-        Assert.Contains("0;grpA\scr1;bottom;1001;9999;1;Not found", Rows(main.u))
+        Assert.Contains("0;grpA\scr1;bottom;1001;9999;1;Not found", Rows(main.MeshErrorTable))
 
         Forms.DuplicatesForm.Button2.PerformClick()
-        Assert.Equal(0, main.t.Rows.Count)
+        Assert.Equal(0, main.SpringTable.Rows.Count)
     End Sub
 
     <Fact>
     Public Sub MeshErrorsCountAndDeleteNotFoundSpringsThenCheckAgain()
-        CheckSprings()
+        TypeSpringsAndCheck()
         Dim errors As DuplicatesForm = Forms.DuplicatesForm
         Assert.Equal({"4", "2"}, {errors.numspr.Text, errors.nodenotf.Text})
 
-        'sorted by status, the grid's rows no longer stand in u's order
+        'sorted by status, the grid's rows no longer stand in MeshErrorTable's order
         errors.DuplicateGrid.Sort(errors.DuplicateGrid.Columns(6), ComponentModel.ListSortDirection.Ascending)
         errors.Button2.PerformClick()
 
         Assert.True(errors.IsDisposed)
-        Assert.Equal(4, main.t.Rows.Count)
+        Assert.Equal(4, main.SpringTable.Rows.Count)
         Assert.Equal({"2", "0"}, {Forms.DuplicatesForm.numspr.Text, Forms.DuplicatesForm.nodenotf.Text})
     End Sub
 
     <Fact>
     Public Sub MeshErrorsDeleteDuplicatesOnlyWhenTheUserSaysYes()
-        CheckSprings()
+        TypeSpringsAndCheck()
 
         Answer("No")
         Forms.DuplicatesForm.Button3.PerformClick()
-        Assert.Equal(6, main.t.Rows.Count)
+        Assert.Equal(6, main.SpringTable.Rows.Count)
 
         Answer("Yes")
         Forms.DuplicatesForm.Button3.PerformClick()
-        Assert.Equal({"0;scr\a;bottom;1001;1002;1", "1;scr\b;top;1001;9999;1", "2;scr\b;top;24;2015;2", "3;x;left;2016;9999;2"}, Rows(main.t))
-        Assert.DoesNotContain("duplWarn", String.Join(" ", Rows(main.u)))
+        Assert.Equal({"0;scr\a;bottom;1001;1002;1", "1;scr\b;top;1001;9999;1", "2;scr\b;top;24;2015;2", "3;x;left;2016;9999;2"}, Rows(main.SpringTable))
+        Assert.DoesNotContain("duplWarn", String.Join(" ", Rows(main.MeshErrorTable)))
     End Sub
 
     <Fact>
     Public Sub SpringErrorsCorrectTheSelectedTypeToItsGroup()
-        CheckSprings()
+        TypeSpringsAndCheck()
         Forms.SpringErrorsForm.Close()
-        main.t.Rows.Add("4", "ang\b", "top", "2001", "2002", "2")
-        main.F()
+        main.SpringTable.Rows.Add("4", "ang\b", "top", "2001", "2002", "2")
+        main.CheckSprings()
         Dim errors As SpringErrorsForm = Forms.SpringErrorsForm
-        'sorted by Shift from the highest, the grid shows t's row 6 before row 1
+        'sorted by Shift from the highest, the grid shows SpringTable's row 6 before row 1
         errors.errt.Sort(errors.errt.Columns("Shift"), ComponentModel.ListSortDirection.Descending)
         errors.errt.ClearSelection()
         errors.errt.Rows(1).Selected = True
 
         errors.Button1.PerformClick()
 
-        Assert.Equal({"scr\a", "ang\b"}, {main.t.Rows(1)("Type"), main.t.Rows(6)("Type")})
+        Assert.Equal({"scr\a", "ang\b"}, {main.SpringTable.Rows(1)("Type"), main.SpringTable.Rows(6)("Type")})
         Assert.Equal("scr\a", errors.errt.Rows(1).Cells("Type").Value)
     End Sub
 
