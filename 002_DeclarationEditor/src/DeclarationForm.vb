@@ -75,10 +75,10 @@ Partial Public Class DeclarationForm
     End Function
 
     Private Sub sprtype_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles sprtype.SelectedIndexChanged
-        ' Reset first because only index 0 sets a nonzero IntProps. Without this, a 1 would carry
-        ' over to the next type picked.
+        ' Reset first because only SingleScrew sets a nonzero IntProps. Without this, a 1 would
+        ' carry over to the next type picked.
         intpropsnum.Value = 0
-        If sprtype.SelectedIndex = 0 Then
+        If sprtype.SelectedIndex = SpringKind.SingleScrew Then
             unum.Text = "100"
             elsette.Text = "scr"
             propsnum.Value = 12
@@ -88,63 +88,63 @@ Partial Public Class DeclarationForm
             ' can be chosen.
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), False)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 1 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.ReservedSlot1 Then
             unum.Text = "200"
             elsette.Text = "scr"
             propsnum.Value = 16
             svarsnum.Value = 23
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), False)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 2 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.SingleHoldDown Then
             unum.Text = "400"
             elsette.Text = "hd"
             propsnum.Value = 20
             svarsnum.Value = 22
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), False)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 3 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.SingleAngleBracket Then
             unum.Text = "800"
             elsette.Text = "ang"
             propsnum.Value = 18
             svarsnum.Value = 23
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), False)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 11 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.ReservedSlot11 Then
             unum.Text = "8000"
             elsette.Text = "scr"
             propsnum.Value = 37
             svarsnum.Value = 53
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), True)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 4 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.CompositeScrew Then
             unum.Text = "1000"
             elsette.Text = "scr"
             propsnum.Value = 37
             svarsnum.Value = 53
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), True)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 6 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.CompositeAngleBracket Then
             unum.Text = "3000"
             elsette.Text = "ang"
             propsnum.Value = 44
             svarsnum.Value = 52
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), True)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 7 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.ReservedSlot7 Then
             unum.Text = "4000"
             elsette.Text = "xrad"
             propsnum.Value = 44
             svarsnum.Value = 52
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), True)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 5 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.CompositeHoldDown Then
             unum.Text = "2000"
             elsette.Text = "gap"
             propsnum.Value = 44
             svarsnum.Value = 52
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), True)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 8 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.DiagonalLightFrame Then
             unum.Text = "5000"
             elsette.Text = "diag"
             propsnum.Value = 20
@@ -152,14 +152,14 @@ Partial Public Class DeclarationForm
             ' This type always gets "1,3", whatever plane is selected.
             dofs.Text = "1,3"
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 9 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.LumpedContact Then
             unum.Text = "6000"
             elsette.Text = "cont"
             propsnum.Value = 4
             svarsnum.Value = 34
             dofs.Text = ConvertDirection(CType(planesel.SelectedItem, String), True)
             notet.Text = sprtype.SelectedItem.ToString
-        ElseIf sprtype.SelectedIndex = 10 Then
+        ElseIf sprtype.SelectedIndex = SpringKind.LinearSpring Then
             unum.Text = "7000"
             elsette.Text = "lin"
             propsnum.Value = 3
@@ -233,7 +233,7 @@ Partial Public Class DeclarationForm
                 If dectab.Rows(row).Cells("DOFseq").Value.ToString.Length <= 3 Then coordinates = "2"
                 If dectab.Rows(row).Cells("DOFseq").Value.ToString.Length <= 1 Then coordinates = "1"
                 writer.WriteLine("** " & dectab.Rows(row).Cells("Note").Value)
-                ' With the index-0 defaults and direction "X" this gives: *USER
+                ' With the SingleScrew defaults and direction "X" this gives: *USER
                 ' ELEMENT,TYPE=U100,NODES=2,COORDINATES=1,PROPERTIES=12,IPROPERTIES=1,VARIABLES=12
                 writer.WriteLine("*USER ELEMENT,TYPE=U" & dectab.Rows(row).Cells("Unumber").Value & ",NODES=2,COORDINATES=" & coordinates & ",PROPERTIES=" & dectab.Rows(row).Cells("Props").Value & ",IPROPERTIES=" & dectab.Rows(row).Cells("IProps").Value & ",VARIABLES=" & dectab.Rows(row).Cells("Svars").Value)
                 writer.WriteLine(dectab.Rows(row).Cells("DOFseq").Value)
